@@ -257,7 +257,7 @@ Public Class EvatModel
         For Each xnode As XmlNode In xd.DocumentElement.ChildNodes
             ' Ownerships refer to phases by id, so the process network must already be loaded
             ' before this runs. Ownerships for unknown phases are skipped.
-            If xnode.Name = "Entity" AndAlso xnode.Attributes.Item("Type").Value = "Actor" Then
+            If xnode.Name = "Entity" AndAlso xnode.Attributes.ItemOf("Type").Value = "Actor" Then
                 Dim actor As New Actor
                 actor.DeSerializeFromXml(xnode, version)
 
@@ -270,11 +270,11 @@ Public Class EvatModel
                         Dim pha As Phase
                         Dim typ As OwnershipTypeEnum
                         Dim perc As Double
-                        pha = GetPhaseById(xnode2.Attributes.Item("Phase").Value)
+                        pha = GetPhaseById(xnode2.Attributes.ItemOf("Phase").Value)
                         If Not pha Is Nothing Then
                             ' Only "Investment" and "O&M" are mapped. Any other text leaves typ
                             ' unassigned by this Select.
-                            Select Case xnode2.Attributes.Item("OwnershipType").Value.ToString
+                            Select Case xnode2.Attributes.ItemOf("OwnershipType").Value.ToString
                                 Case "Investment"
                                     typ = OwnershipTypeEnum.Investment
                                 Case "O&M"
@@ -283,7 +283,7 @@ Public Class EvatModel
                             ' Numbers are parsed with the invariant culture, so "." is the decimal
                             ' mark on every machine and "," is accepted only as a thousands
                             ' separator. A missing attribute throws.
-                            perc = Double.Parse(xnode2.Attributes.Item("Percentage").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
+                            perc = Double.Parse(xnode2.Attributes.ItemOf("Percentage").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
                             Dim own As Ownership = actor.CreateOwnership(pha, typ, perc)
                         End If
                     End If
@@ -295,12 +295,12 @@ Public Class EvatModel
         For Each xnode As XmlNode In xd.DocumentElement.ChildNodes
             If xnode.Name = "ResourceEvatDefinition" Then
                 Dim types As New List(Of ResourceTypeEnum)
-                Dim res As Resource = GetResourceById(xnode.Attributes.Item("Resource").Value)
+                Dim res As Resource = GetResourceById(xnode.Attributes.ItemOf("Resource").Value)
 
                 If Not res Is Nothing Then
                     'if have multiple selection, there will be more than one resource type string in XML separated by ";"
-                    If xnode.Attributes.Item("ResourceType").Value.ToString.Contains(";") Then
-                        Dim resourcetypeStr As String() = xnode.Attributes.Item("ResourceType").Value.Split(";"c)
+                    If xnode.Attributes.ItemOf("ResourceType").Value.ToString.Contains(";") Then
+                        Dim resourcetypeStr As String() = xnode.Attributes.ItemOf("ResourceType").Value.Split(";"c)
                         For Each typeStr As String In resourcetypeStr
                             Select Case typeStr
                                 Case "Other"
@@ -320,7 +320,7 @@ Public Class EvatModel
                         Next
 
                     Else
-                        Select Case xnode.Attributes.Item("ResourceType").Value.ToString
+                        Select Case xnode.Attributes.ItemOf("ResourceType").Value.ToString
                             Case "Other"
                                 types.Add(ResourceTypeEnum.Other)
                             Case "Water"
@@ -353,7 +353,7 @@ Public Class EvatModel
         'Loop thrugh all Phases and create phase cost definitions
         For Each xnode As XmlNode In xd.DocumentElement.ChildNodes
             If xnode.Name = "PhaseCostDefinition" Then
-                Dim pha As Phase = GetPhaseById(xnode.Attributes.Item("Phase").Value)
+                Dim pha As Phase = GetPhaseById(xnode.Attributes.ItemOf("Phase").Value)
                 If Not pha Is Nothing Then
                     Dim inv As Double = 0
                     Dim lif As Integer = 0
@@ -367,10 +367,10 @@ Public Class EvatModel
                     ' Two layouts are read: one investment stored as attributes on this element,
                     ' or several stored as InvestmentCosts child elements. An all-zero triple is
                     ' never added.
-                    If xnode.Attributes.Item("InvestmentCost") IsNot Nothing Then
-                        If xnode.Attributes.Item("InvestmentCost") IsNot Nothing Then inv = Double.Parse(xnode.Attributes.Item("InvestmentCost").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
-                        If xnode.Attributes.Item("InvestmentLifetime") IsNot Nothing Then lif = Integer.Parse(xnode.Attributes.Item("InvestmentLifetime").Value)
-                        If xnode.Attributes.Item("InvestmentInterestRate") IsNot Nothing Then rat = Double.Parse(xnode.Attributes.Item("InvestmentInterestRate").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
+                    If xnode.Attributes.ItemOf("InvestmentCost") IsNot Nothing Then
+                        If xnode.Attributes.ItemOf("InvestmentCost") IsNot Nothing Then inv = Double.Parse(xnode.Attributes.ItemOf("InvestmentCost").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
+                        If xnode.Attributes.ItemOf("InvestmentLifetime") IsNot Nothing Then lif = Integer.Parse(xnode.Attributes.ItemOf("InvestmentLifetime").Value)
+                        If xnode.Attributes.ItemOf("InvestmentInterestRate") IsNot Nothing Then rat = Double.Parse(xnode.Attributes.ItemOf("InvestmentInterestRate").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
                         If Not inv = 0 OrElse Not lif = 0 OrElse Not rat = 0 Then pcd.AddInvCost(inv, lif, rat)
                     Else
                         For Each xnode2 As XmlNode In xnode.ChildNodes
@@ -378,12 +378,12 @@ Public Class EvatModel
                             lif = 0
                             rat = 0
                             If xnode2.Name = "InvestmentCosts" Then
-                                inv = Double.Parse(xnode2.Attributes.Item("InvestmentCost").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
+                                inv = Double.Parse(xnode2.Attributes.ItemOf("InvestmentCost").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
                                 ' Every attribute is required in the child form. The lifetime is
                                 ' read as an integer with the current culture, unlike the other
                                 ' numbers.
-                                lif = Integer.Parse(xnode2.Attributes.Item("InvestmentLifetime").Value)
-                                rat = Double.Parse(xnode2.Attributes.Item("InvestmentInterestRate").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
+                                lif = Integer.Parse(xnode2.Attributes.ItemOf("InvestmentLifetime").Value)
+                                rat = Double.Parse(xnode2.Attributes.ItemOf("InvestmentInterestRate").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
                                 If Not inv = 0 OrElse Not lif = 0 OrElse Not rat = 0 Then pcd.AddInvCost(inv, lif, rat)
                             End If
                         Next
@@ -392,7 +392,7 @@ Public Class EvatModel
 
                     ' The operating and maintenance cost is set only when the attribute is
                     ' present. Otherwise it keeps the value the new definition was created with.
-                    If xnode.Attributes.Item("OAndMCost") IsNot Nothing Then pcd.OpAndMaint = Double.Parse(xnode.Attributes.Item("OAndMCost").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
+                    If xnode.Attributes.ItemOf("OAndMCost") IsNot Nothing Then pcd.OpAndMaint = Double.Parse(xnode.Attributes.ItemOf("OAndMCost").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
 
                     For Each xnode2 As XmlNode In xnode.ChildNodes
                         Dim val As Double
@@ -404,20 +404,20 @@ Public Class EvatModel
                         Dim res As Resource
 
                         If xnode2.Name = "FlowCostDefinition" Then
-                            val = Double.Parse(xnode2.Attributes.Item("Value").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
+                            val = Double.Parse(xnode2.Attributes.ItemOf("Value").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
                             fix = 0
-                            If xnode2.Attributes.Item("FixedCharge") IsNot Nothing Then fix = Double.Parse(xnode2.Attributes.Item("FixedCharge").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
+                            If xnode2.Attributes.ItemOf("FixedCharge") IsNot Nothing Then fix = Double.Parse(xnode2.Attributes.ItemOf("FixedCharge").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
 
                             wat = 0
-                            If xnode2.Attributes.Item("WaterImportCost") IsNot Nothing Then wat = Double.Parse(xnode2.Attributes.Item("WaterImportCost").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
+                            If xnode2.Attributes.ItemOf("WaterImportCost") IsNot Nothing Then wat = Double.Parse(xnode2.Attributes.ItemOf("WaterImportCost").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
 
                             prt = PricingTypeEnum.FlatPricing
-                            If xnode2.Attributes.Item("PriceType") IsNot Nothing AndAlso xnode2.Attributes.Item("PriceType").Value = "QuantityBasedPricing" Then prt = PricingTypeEnum.QuantityBasedPricing
+                            If xnode2.Attributes.ItemOf("PriceType") IsNot Nothing AndAlso xnode2.Attributes.ItemOf("PriceType").Value = "QuantityBasedPricing" Then prt = PricingTypeEnum.QuantityBasedPricing
 
                             fld = Nothing
-                            res = GetResourceById(xnode2.Attributes.Item("Resource").Value)
+                            res = GetResourceById(xnode2.Attributes.ItemOf("Resource").Value)
 
-                            link = GetLikById(xnode2.Attributes.Item("FlowDefLink").Value)
+                            link = GetLikById(xnode2.Attributes.ItemOf("FlowDefLink").Value)
 
                             ' The flow stays Nothing when the link id matches none of the model's
                             ' links. In that case the entry is dropped at the check below.
@@ -455,7 +455,7 @@ Public Class EvatModel
                                             ' Lower and Upper go through Convert.ToInt32, so they
                                             ' must be whole numbers. The price uses the invariant
                                             ' culture like the other values.
-                                            rng = New PriceRange(Convert.ToInt32(xnode3.Attributes.Item("Lower").Value), Convert.ToInt32(xnode3.Attributes.Item("Upper").Value), Double.Parse(xnode3.Attributes.Item("RangeValue").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture))
+                                            rng = New PriceRange(Convert.ToInt32(xnode3.Attributes.ItemOf("Lower").Value), Convert.ToInt32(xnode3.Attributes.ItemOf("Upper").Value), Double.Parse(xnode3.Attributes.ItemOf("RangeValue").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture))
                                             fcd.RangeValues.Add(rng)
                                         Next
                                     End If
@@ -464,17 +464,17 @@ Public Class EvatModel
 
 
                         ElseIf xnode2.Name = "FlowBenefitDefinition" Then
-                            val = Double.Parse(xnode2.Attributes.Item("Value").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
+                            val = Double.Parse(xnode2.Attributes.ItemOf("Value").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
                             fix = 0
-                            If xnode2.Attributes.Item("FixedCharge") IsNot Nothing Then fix = Double.Parse(xnode2.Attributes.Item("FixedCharge").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
+                            If xnode2.Attributes.ItemOf("FixedCharge") IsNot Nothing Then fix = Double.Parse(xnode2.Attributes.ItemOf("FixedCharge").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
                             prt = PricingTypeEnum.FlatPricing
-                            If xnode2.Attributes.Item("PriceType") IsNot Nothing AndAlso xnode2.Attributes.Item("PriceType").Value = "QuantityBasedPricing" Then prt = PricingTypeEnum.QuantityBasedPricing
+                            If xnode2.Attributes.ItemOf("PriceType") IsNot Nothing AndAlso xnode2.Attributes.ItemOf("PriceType").Value = "QuantityBasedPricing" Then prt = PricingTypeEnum.QuantityBasedPricing
                             wat = 0
-                            If xnode2.Attributes.Item("WaterImportCost") IsNot Nothing Then wat = Double.Parse(xnode2.Attributes.Item("WaterImportCost").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
+                            If xnode2.Attributes.ItemOf("WaterImportCost") IsNot Nothing Then wat = Double.Parse(xnode2.Attributes.ItemOf("WaterImportCost").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
                             fld = Nothing
-                            res = GetResourceById(xnode2.Attributes.Item("Resource").Value)
+                            res = GetResourceById(xnode2.Attributes.ItemOf("Resource").Value)
 
-                            link = GetLikById(xnode2.Attributes.Item("FlowDefLink").Value)
+                            link = GetLikById(xnode2.Attributes.ItemOf("FlowDefLink").Value)
 
                             For Each mlink As Link In Links()
                                 If mlink Is link Then
@@ -499,7 +499,7 @@ Public Class EvatModel
 
                                     fbd.RangeValues.Clear()
                                     For Each xnode3 As XmlNode In xnode2.ChildNodes
-                                        rng = New PriceRange(Convert.ToInt32(xnode3.Attributes.Item("Lower").Value), Convert.ToInt32(xnode3.Attributes.Item("Upper").Value), Double.Parse(xnode3.Attributes.Item("RangeValue").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture))
+                                        rng = New PriceRange(Convert.ToInt32(xnode3.Attributes.ItemOf("Lower").Value), Convert.ToInt32(xnode3.Attributes.ItemOf("Upper").Value), Double.Parse(xnode3.Attributes.ItemOf("RangeValue").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture))
                                         fbd.RangeValues.Add(rng)
                                     Next
                                 End If

@@ -61,6 +61,30 @@ Public Class ResourceEvatDefinition
         End Get
     End Property
 
+    Public ReadOnly Property IsWater() As Boolean
+        Get
+            Return ContainsResourceType(ResourceTypeEnum.Water)
+        End Get
+    End Property
+
+    Public ReadOnly Property IsProduct() As Boolean
+        Get
+            Return ContainsResourceType(ResourceTypeEnum.Product)
+        End Get
+    End Property
+
+    Public ReadOnly Property IsEmission() As Boolean
+        Get
+            Return ContainsResourceType(ResourceTypeEnum.Emission)
+        End Get
+    End Property
+
+    Public ReadOnly Property IsProductiveInput() As Boolean
+        Get
+            Return ContainsResourceType(ResourceTypeEnum.ProductiveInput)
+        End Get
+    End Property
+
     Public Sub AddResourceType(ByVal resourceType As ResourceTypeEnum)
         If Not _resourceTypes.Contains(resourceType) Then _resourceTypes.Add(resourceType)
     End Sub
