@@ -201,7 +201,7 @@ Public Class ReportHelper
                     Dim resEvatDefinition As ResourceEvatDefinition = Model.GetResourceEvatDefinitionByResource(gridFlowDef.Flow.Resource)
                     ' Inputs are flow costs whose resource is marked ImportCost. UpdateAnnualCosts
                     ' uses the same filter.
-                    If resEvatDefinition.ContainsResourceType(ResourceTypeEnum.ImportCost) Then
+                    If resEvatDefinition.ContainsResourceType(ResourceTypeEnum.ProductiveInput) Then
                         gridDataItems.Add(New EVATFinancialCostGridDataItem(gridFlowDef, Model))
                     End If
                 Next
@@ -245,7 +245,7 @@ Public Class ReportHelper
                     ' Emission costs come from the stage's flow benefits, filtered by
                     ' EmissionCost. A resource marked both EmissionCost and Income appears here
                     ' and in the Income table.
-                    If resEvatDefinition.ContainsResourceType(ResourceTypeEnum.EmissionCost) Then
+                    If resEvatDefinition.ContainsResourceType(ResourceTypeEnum.Emission) Then
                         gridDataFinancialBenefitItems.Add(New EVATFinancialCostGridDataItem(gridFlowDef, Model))
                     End If
                 Next
@@ -288,7 +288,7 @@ Public Class ReportHelper
                 For Each gridFlowDef As FlowEvatDefinition In Model.GetPhaseCostDefinitionByPhase(currPhase).FlowBenefits
                     Dim obj As ResourceEvatDefinition = Model.GetResourceEvatDefinitionByResource(gridFlowDef.Flow.Resource)
                     ' These rows sum to the value UpdateAnnualBenefits gives for the stage.
-                    If obj.ContainsResourceType(ResourceTypeEnum.Income) Then
+                    If obj.ContainsResourceType(ResourceTypeEnum.Product) Then
                         gridIncomeDataList.Add(New PhaseIncome_GridDataItem(gridFlowDef))
                     End If
                 Next
@@ -467,7 +467,7 @@ Public Class ReportHelper
         'Flow Benefits
         For Each gridFlowDef As FlowEvatDefinition In theModel.GetPhaseCostDefinitionByPhase(thephase).FlowBenefits
             Dim obj As ResourceEvatDefinition = theModel.GetResourceEvatDefinitionByResource(gridFlowDef.Flow.Resource)
-            If obj.ContainsResourceType(ResourceTypeEnum.Income) Then
+            If obj.ContainsResourceType(ResourceTypeEnum.Product) Then
                 AnnualFinancialBenefitValue = AnnualFinancialBenefitValue + gridFlowDef.Flow.Quantity * gridFlowDef.Value
             End If
         Next
@@ -489,7 +489,7 @@ Public Class ReportHelper
 
         For Each cost As PhaseEvatDefinition.InvestmentCost In theModel.GetPhaseCostDefinitionByPhase(thePhase).InvestmentCosts
             'Get properties of current investment
-            Dim totalCost As Double = cost.InvestmentCost
+            Dim totalCost As Double = cost.InvCost
             Dim lifetime As Integer = cost.InvLifetime
             Dim discountRate As Double = cost.InvInterestRate
 
@@ -519,8 +519,8 @@ Public Class ReportHelper
         'Flow Costs        
         For Each gridFlowDef As FlowEvatDefinition In theModel.GetPhaseCostDefinitionByPhase(thePhase).FlowCosts
             Dim obj As ResourceEvatDefinition = theModel.GetResourceEvatDefinitionByResource(gridFlowDef.Flow.Resource)
-            If obj.ContainsResourceType(ResourceTypeEnum.ImportCost) Then
-                If obj.ContainsResourceType(ResourceTypeEnum.WaterService) Then
+            If obj.ContainsResourceType(ResourceTypeEnum.ProductiveInput) Then
+                If obj.ContainsResourceType(ResourceTypeEnum.Water) Then
                     ' Water-service inputs are priced with WaterImportCost instead of Value, as in
                     ' the cost grid's UnitCost.
                     annualOAndMCost = annualOAndMCost + gridFlowDef.Flow.Quantity * gridFlowDef.WaterImportCost
@@ -533,7 +533,7 @@ Public Class ReportHelper
         ' Emission costs are kept among the flow benefits but are added to the O&M cost.
         For Each gridFlowDef As FlowEvatDefinition In theModel.GetPhaseCostDefinitionByPhase(thePhase).FlowBenefits
             Dim obj As ResourceEvatDefinition = theModel.GetResourceEvatDefinitionByResource(gridFlowDef.Flow.Resource)
-            If obj.ContainsResourceType(ResourceTypeEnum.EmissionCost) Then
+            If obj.ContainsResourceType(ResourceTypeEnum.Emission) Then
                 annualOAndMCost = annualOAndMCost + gridFlowDef.Flow.Quantity * gridFlowDef.Value
             End If
         Next
@@ -629,8 +629,8 @@ Public Class ReportHelper
         Public Property UnitCost() As Double
             Get
                 Dim obj As ResourceEvatDefinition = _model.GetResourceEvatDefinitionByResource(_flowEvatDef.Flow.Resource)
-                If obj.ContainsResourceType(ResourceTypeEnum.EmissionCost) Or obj.ContainsResourceType(ResourceTypeEnum.ImportCost) Then
-                    If obj.ContainsResourceType(ResourceTypeEnum.WaterService) Then
+                If obj.ContainsResourceType(ResourceTypeEnum.Emission) Or obj.ContainsResourceType(ResourceTypeEnum.ProductiveInput) Then
+                    If obj.ContainsResourceType(ResourceTypeEnum.Water) Then
                         Return _flowEvatDef.WaterImportCost
                     Else
                         Return _flowEvatDef.Value
@@ -640,8 +640,8 @@ Public Class ReportHelper
             End Get
             Set(ByVal value As Double)
                 Dim obj As ResourceEvatDefinition = _model.GetResourceEvatDefinitionByResource(_flowEvatDef.Flow.Resource)
-                If obj.ContainsResourceType(ResourceTypeEnum.ImportCost) Or obj.ContainsResourceType(ResourceTypeEnum.EmissionCost) Then
-                    If obj.ContainsResourceType(ResourceTypeEnum.WaterService) Then
+                If obj.ContainsResourceType(ResourceTypeEnum.ProductiveInput) Or obj.ContainsResourceType(ResourceTypeEnum.Emission) Then
+                    If obj.ContainsResourceType(ResourceTypeEnum.Water) Then
                         _flowEvatDef.WaterImportCost = value
                     Else
                         _flowEvatDef.Value = value
@@ -657,8 +657,8 @@ Public Class ReportHelper
         Public ReadOnly Property Cost() As Double
             Get
                 Dim obj As ResourceEvatDefinition = _model.GetResourceEvatDefinitionByResource(_flowEvatDef.Flow.Resource)
-                If obj.ContainsResourceType(ResourceTypeEnum.ImportCost) Or obj.ContainsResourceType(ResourceTypeEnum.EmissionCost) Then
-                    If obj.ContainsResourceType(ResourceTypeEnum.WaterService) Then
+                If obj.ContainsResourceType(ResourceTypeEnum.ProductiveInput) Or obj.ContainsResourceType(ResourceTypeEnum.Emission) Then
+                    If obj.ContainsResourceType(ResourceTypeEnum.Water) Then
                         Return _flowEvatDef.Flow.Quantity * _flowEvatDef.WaterImportCost
                     Else
                         Return _flowEvatDef.Flow.Quantity * _flowEvatDef.Value
@@ -692,10 +692,10 @@ Public Class ReportHelper
 
         Public Property Cost() As Double
             Get
-                Return _invCost.InvestmentCost
+                Return _invCost.InvCost
             End Get
             Set(ByVal value As Double)
-                _invCost.InvestmentCost = value
+                _invCost.InvCost = value
 
             End Set
         End Property
@@ -722,12 +722,12 @@ Public Class ReportHelper
         Public ReadOnly Property AnnualInvestmentCost() As Double
             Get
                 If _invCost.InvInterestRate <= 0.000001 Then  'negligible interest rate                        
-                    Return _invCost.InvestmentCost / _invCost.InvLifetime
+                    Return _invCost.InvCost / _invCost.InvLifetime
                 Else
                     ' Same formula as UpdateAnnualCosts. It works on the stored fraction, not on
                     ' the percent the grid shows. Example: 1000 over 10 years at 0.05 gives
                     ' 129.50. Rates at or below 0.000001 fall back to cost / lifetime.
-                    Return _invCost.InvestmentCost * _invCost.InvInterestRate / (1 / ((_invCost.InvInterestRate + 1) ^ _invCost.InvLifetime) - 1) * -1
+                    Return _invCost.InvCost * _invCost.InvInterestRate / (1 / ((_invCost.InvInterestRate + 1) ^ _invCost.InvLifetime) - 1) * -1
                 End If
             End Get
         End Property
@@ -958,20 +958,20 @@ Public Class ReportHelper
         Public Property PriceType() As String
             Get
                 If IsPartial Then
-                    If _indirectFlowEvatDef.PricingType = PricingTypeEnum.flatRate Then
+                    If _indirectFlowEvatDef.PricingType = PricingTypeEnum.FlatPricing Then
                         Return "Fixed Volumetric"
                     Else
                         Return "Block Volumetric"
                     End If
                 Else
                     If IsPartial Then
-                        If _indirectFlowEvatDef.PricingType = PricingTypeEnum.flatRate Then
+                        If _indirectFlowEvatDef.PricingType = PricingTypeEnum.FlatPricing Then
                             Return "Fixed Volumetric"
                         Else
                             Return "Block Volumetric"
                         End If
                     Else
-                        If _directFlowEvatDef.PricingType = PricingTypeEnum.flatRate Then
+                        If _directFlowEvatDef.PricingType = PricingTypeEnum.FlatPricing Then
                             Return "Fixed Volumetric"
                         Else
                             Return "Block Volumetric"
@@ -982,15 +982,15 @@ Public Class ReportHelper
             Set(ByVal value As String)
                 If IsPartial Then
                     If value = "Fixed Volumetric" Then
-                        _indirectFlowEvatDef.PricingType = PricingTypeEnum.flatRate
+                        _indirectFlowEvatDef.PricingType = PricingTypeEnum.FlatPricing
                     Else
-                        _indirectFlowEvatDef.PricingType = PricingTypeEnum.blockRate
+                        _indirectFlowEvatDef.PricingType = PricingTypeEnum.QuantityBasedPricing
                     End If
                 Else
                     If value = "Fixed Volumetric" Then
-                        _directFlowEvatDef.PricingType = PricingTypeEnum.flatRate
+                        _directFlowEvatDef.PricingType = PricingTypeEnum.FlatPricing
                     Else
-                        _directFlowEvatDef.PricingType = PricingTypeEnum.blockRate
+                        _directFlowEvatDef.PricingType = PricingTypeEnum.QuantityBasedPricing
                     End If
                 End If
             End Set
@@ -1005,14 +1005,14 @@ Public Class ReportHelper
             Get
                 If IsPartial Then
                     Select Case _indirectFlowEvatDef.PricingType
-                        Case PricingTypeEnum.blockRate
+                        Case PricingTypeEnum.QuantityBasedPricing
                             Return _indirectFlowEvatDef.Value
                         Case Else
                             Return _indirectFlowEvatDef.FixedCharge + _indirectFlowEvatDef.Value * _indirectFlowEvatDef.Flow.Quantity
                     End Select
                 Else
                     Select Case _directFlowEvatDef.PricingType
-                        Case PricingTypeEnum.blockRate
+                        Case PricingTypeEnum.QuantityBasedPricing
                             Return _directFlowEvatDef.Value
                         Case Else
                             Return _directFlowEvatDef.FixedCharge + _directFlowEvatDef.Value * _directFlowEvatDef.Flow.Quantity
@@ -1024,7 +1024,7 @@ Public Class ReportHelper
         Public Property UnitCost() As String
             Get
                 If IsPartial Then
-                    If _indirectFlowEvatDef.PricingType = PricingTypeEnum.flatRate Then
+                    If _indirectFlowEvatDef.PricingType = PricingTypeEnum.FlatPricing Then
                         ' The Double is converted to text implicitly, so this flat rate is not
                         ' formatted with "#,0.00" the way the direct branch is.
                         Return _indirectFlowEvatDef.Value
@@ -1036,7 +1036,7 @@ Public Class ReportHelper
                         Return "{ " & result & " }"
                     End If
                 Else
-                    If _directFlowEvatDef.PricingType = PricingTypeEnum.flatRate Then
+                    If _directFlowEvatDef.PricingType = PricingTypeEnum.FlatPricing Then
                         Return _directFlowEvatDef.Value.ToString("#,0.00")
                     Else
                         Dim result As String = ""
@@ -1066,7 +1066,7 @@ Public Class ReportHelper
             Get
 
                 If IsPartial Then
-                    If _indirectFlowEvatDef.PricingType = PricingTypeEnum.flatRate Then
+                    If _indirectFlowEvatDef.PricingType = PricingTypeEnum.FlatPricing Then
                         Return _indirectFlowEvatDef.Value
                     Else
                         Dim result As String = ""
@@ -1093,7 +1093,7 @@ Public Class ReportHelper
 
                     End If
                 Else
-                    If _directFlowEvatDef.PricingType = PricingTypeEnum.flatRate Then
+                    If _directFlowEvatDef.PricingType = PricingTypeEnum.FlatPricing Then
                         Return _directFlowEvatDef.Value.ToString("#,0.00")
                     Else
                         Dim result As String = ""
@@ -1536,7 +1536,7 @@ Public Class ReportHelper
                     Dim flow As FlowDefinition = gridFlowDef.Flow
                     Dim flowResEvatDef As ResourceEvatDefinition = theModel.GetResourceEvatDefinitionByResource(flow.Resource)
                     ' Only resources marked WaterService are traded between actors.
-                    If flowResEvatDef.ContainsResourceType(ResourceTypeEnum.WaterService) Then
+                    If flowResEvatDef.ContainsResourceType(ResourceTypeEnum.Water) Then
                         For Each otherActor As Actor In actors
                             For Each otherOwnership As Ownership In otherActor.ownerships
                                 ' Adds one direct row for each other actor holding an O&M
@@ -1657,7 +1657,7 @@ Public Class ReportHelper
                 For Each gridFlowDef As FlowEvatDefinition In currPhaseDefinition.FlowBenefits
                     Dim flow As FlowDefinition = gridFlowDef.Flow
                     Dim flowResEvatDef As ResourceEvatDefinition = theModel.GetResourceEvatDefinitionByResource(flow.Resource)
-                    If flowResEvatDef.ContainsResourceType(ResourceTypeEnum.WaterService) Then
+                    If flowResEvatDef.ContainsResourceType(ResourceTypeEnum.Water) Then
                         For Each otherActor As Actor In actors
                             For Each otherOwnership As Ownership In otherActor.ownerships
                                 If otherOwnership.Ownership_Type = "O&M" AndAlso otherOwnership.Phase Is flow.Link.ActualTarget.Phase Then

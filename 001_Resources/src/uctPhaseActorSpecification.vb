@@ -59,7 +59,7 @@ Public Class uctPhaseActorSpecification
 
         Dim actor As Actor = DirectCast(cboOAndMActorName.SelectedItem, Actor)
         Dim newOwnership As Ownership
-        Dim ownershipType As OwnershipTypeEnum = OwnershipTypeEnum.OAndM
+        Dim ownershipType As OwnershipTypeEnum = OwnershipTypeEnum.OpAndMaint
         Dim possibleOwnership As Ownership
 
         ' Check if the combination of actor has already ownership in the selected phase

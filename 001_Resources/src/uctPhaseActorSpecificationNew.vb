@@ -140,7 +140,7 @@ Public Class uctPhaseActorSpecificationNew
         End If
 
         Dim newActor As Actor = CType(cmbOpAndMaintActors.SelectedItem, Actor)
-        Dim newOwnership As Ownership = newActor.CreateOwnership(thePhase, OwnershipTypeEnum.OandM, 100.0)
+        Dim newOwnership As Ownership = newActor.CreateOwnership(thePhase, OwnershipTypeEnum.OpAndMaint, 100.0)
 
         RaiseEvent ModelModified()
 

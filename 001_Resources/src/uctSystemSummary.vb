@@ -55,7 +55,7 @@ Public Class uctSystemSummary
                 Dim result As Double = 0
 
                 For Each invCost As PhaseEvatDefinition.InvestmentCost In _model.GetPhaseCostDefinitionByPhase(_phase).InvestmentCosts
-                    Dim invCostVal As Double = invCost.InvestmentCost
+                    Dim invCostVal As Double = invCost.InvCost
                     Dim invIntRate As Double = invCost.InvInterestRate
                     Dim invLifetime As Double = invCost.InvLifetime
                     If invIntRate <= 0.000001 Then
@@ -85,8 +85,8 @@ Public Class uctSystemSummary
 
                 For Each flowCostDef As FlowEvatDefinition In _model.GetPhaseCostDefinitionByPhase(_phase).FlowCosts
                     Dim resDef As ResourceEvatDefinition = _model.GetResourceEvatDefinitionByResource(flowCostDef.Flow.Resource)
-                    If resDef.ContainsResourceType(ResourceTypeEnum.Costs) Then
-                        If resDef.ContainsResourceType(ResourceTypeEnum.MarketableWater) Then
+                    If resDef.ContainsResourceType(ResourceTypeEnum.ProductiveInput) Then
+                        If resDef.ContainsResourceType(ResourceTypeEnum.Water) Then
                             result += (flowCostDef.Flow.Quantity * flowCostDef.WaterImportCost)
                         Else
                             result += (flowCostDef.Flow.Quantity * flowCostDef.Value)
@@ -97,7 +97,7 @@ Public Class uctSystemSummary
                 ' the total only when its Value is negative.
                 For Each flowBenDef As FlowEvatDefinition In _model.GetPhaseCostDefinitionByPhase(_phase).FlowBenefits
                     Dim resDef As ResourceEvatDefinition = _model.GetResourceEvatDefinitionByResource(flowBenDef.Flow.Resource)
-                    If resDef.ContainsResourceType(ResourceTypeEnum.CostOffset) Then
+                    If resDef.ContainsResourceType(ResourceTypeEnum.Emission) Then
                         result += (flowBenDef.Flow.Quantity * flowBenDef.Value)
                     End If
                 Next
@@ -118,7 +118,7 @@ Public Class uctSystemSummary
 
                 For Each flowBenDef As FlowEvatDefinition In _model.GetPhaseCostDefinitionByPhase(_phase).FlowBenefits
                     Dim resDef As ResourceEvatDefinition = _model.GetResourceEvatDefinitionByResource(flowBenDef.Flow.Resource)
-                    If resDef.ContainsResourceType(ResourceTypeEnum.Revenues) Then
+                    If resDef.ContainsResourceType(ResourceTypeEnum.Product) Then
                         result += (flowBenDef.Flow.Quantity * flowBenDef.Value)
                     End If
                 Next
@@ -170,7 +170,7 @@ Public Class uctSystemSummary
                         Dim ownedPhase As Phase = actorOwnership.Phase
                         Dim stageInvestCosts As Double = 0
                         For Each invCost As PhaseEvatDefinition.InvestmentCost In _model.GetPhaseCostDefinitionByPhase(ownedPhase).InvestmentCosts
-                            Dim invCostVal As Double = invCost.InvestmentCost
+                            Dim invCostVal As Double = invCost.InvCost
                             Dim invIntRate As Double = invCost.InvInterestRate
                             Dim invLifetime As Integer = invCost.InvLifetime
                             If invIntRate <= 0.000001 Then
@@ -208,8 +208,8 @@ Public Class uctSystemSummary
                         result += _model.GetPhaseCostDefinitionByPhase(ownedPhase).OpAndMaint
                         For Each flowCostDef As FlowEvatDefinition In _model.GetPhaseCostDefinitionByPhase(ownedPhase).FlowCosts
                             Dim resDef As ResourceEvatDefinition = _model.GetResourceEvatDefinitionByResource(flowCostDef.Flow.Resource)
-                            If resDef.ContainsResourceType(ResourceTypeEnum.Costs) Then
-                                If resDef.ContainsResourceType(ResourceTypeEnum.MarketableWater) Then
+                            If resDef.ContainsResourceType(ResourceTypeEnum.ProductiveInput) Then
+                                If resDef.ContainsResourceType(ResourceTypeEnum.Water) Then
                                     result += (flowCostDef.Flow.Quantity * flowCostDef.WaterImportCost)
                                 Else
                                     result += (flowCostDef.Flow.Quantity * flowCostDef.Value)
@@ -218,7 +218,7 @@ Public Class uctSystemSummary
                         Next
                         For Each flowBenDef As FlowEvatDefinition In _model.GetPhaseCostDefinitionByPhase(ownedPhase).FlowBenefits
                             Dim resDef As ResourceEvatDefinition = _model.GetResourceEvatDefinitionByResource(flowBenDef.Flow.Resource)
-                            If resDef.ContainsResourceType(ResourceTypeEnum.CostOffset) Then
+                            If resDef.ContainsResourceType(ResourceTypeEnum.Emission) Then
                                 result += (flowBenDef.Flow.Quantity * flowBenDef.Value)
                             End If
                         Next
@@ -274,7 +274,7 @@ Public Class uctSystemSummary
                         Dim ownedPhase As Phase = actorOwnership.Phase
                         For Each flowBenDef As FlowEvatDefinition In _model.GetPhaseCostDefinitionByPhase(ownedPhase).FlowBenefits
                             Dim resDef As ResourceEvatDefinition = _model.GetResourceEvatDefinitionByResource(flowBenDef.Flow.Resource)
-                            If resDef.ContainsResourceType(ResourceTypeEnum.Revenues) Then
+                            If resDef.ContainsResourceType(ResourceTypeEnum.Product) Then
                                 result += (flowBenDef.Flow.Quantity * flowBenDef.Value)
                             End If
                         Next
@@ -324,7 +324,7 @@ Public Class uctSystemSummary
                         Dim flow As FlowDefinition = flowBenDef.Flow
                         Dim flowRes As ResourceEvatDefinition = _model.GetResourceEvatDefinitionByResource(flow.Resource)
 
-                        If flowRes.ContainsResourceType(ResourceTypeEnum.MarketableWater) Then
+                        If flowRes.ContainsResourceType(ResourceTypeEnum.Water) Then
 
                             For Each otherActor As Actor In otherActors
                                 For Each otherOwn As Ownership In otherActor.ownerships
@@ -430,7 +430,7 @@ Public Class uctSystemSummary
                         Dim flow As FlowDefinition = flowCostDef.Flow
                         Dim flowRes As ResourceEvatDefinition = _model.GetResourceEvatDefinitionByResource(flow.Resource)
 
-                        If flowRes.ContainsResourceType(ResourceTypeEnum.MarketableWater) Then
+                        If flowRes.ContainsResourceType(ResourceTypeEnum.Water) Then
 
                             For Each otherActor As Actor In otherActors
                                 For Each otherOwn As Ownership In otherActor.ownerships
@@ -631,7 +631,7 @@ Public Class uctSystemSummary
         Public Property PriceType() As String
             Get
                 If IsPartial Then
-                    If _indirectFlowEvatDef.PricingType = PricingTypeEnum.FixedVolumetric Then
+                    If _indirectFlowEvatDef.PricingType = PricingTypeEnum.FlatPricing Then
                         Return "Fixed Volumetric"
                     Else
                         Return "Block Volumetric"
@@ -639,13 +639,13 @@ Public Class uctSystemSummary
                 End If
 
                 If IsPartial Then
-                    If _indirectFlowEvatDef.PricingType = PricingTypeEnum.FixedVolumetric Then
+                    If _indirectFlowEvatDef.PricingType = PricingTypeEnum.FlatPricing Then
                         Return "Fixed Volumetric"
                     Else
                         Return "Block Volumetric"
                     End If
                 Else
-                    If _directFlowEvatDef.PricingType = PricingTypeEnum.FixedVolumetric Then
+                    If _directFlowEvatDef.PricingType = PricingTypeEnum.FlatPricing Then
                         Return "Fixed Volumetric"
                     Else
                         Return "Block Volumetric"
@@ -656,17 +656,17 @@ Public Class uctSystemSummary
                 ' Any text other than exactly "Fixed Volumetric" selects BlockVolumetric.
                 If IsPartial Then
                     If value = "Fixed Volumetric" Then
-                        _indirectFlowEvatDef.PricingType = PricingTypeEnum.FixedVolumetric
+                        _indirectFlowEvatDef.PricingType = PricingTypeEnum.FlatPricing
                     Else
-                        _indirectFlowEvatDef.PricingType = PricingTypeEnum.BlockVolumetric
+                        _indirectFlowEvatDef.PricingType = PricingTypeEnum.QuantityBasedPricing
                     End If
                     Exit Property
                 End If
 
                 If value = "Fixed Volumetric" Then
-                    _directFlowEvatDef.PricingType = PricingTypeEnum.FixedVolumetric
+                    _directFlowEvatDef.PricingType = PricingTypeEnum.FlatPricing
                 Else
-                    _directFlowEvatDef.PricingType = PricingTypeEnum.BlockVolumetric
+                    _directFlowEvatDef.PricingType = PricingTypeEnum.QuantityBasedPricing
                 End If
             End Set
         End Property
@@ -679,14 +679,14 @@ Public Class uctSystemSummary
             Get
                 If IsPartial Then
                     Select Case _indirectFlowEvatDef.PricingType
-                        Case PricingTypeEnum.BlockVolumetric
+                        Case PricingTypeEnum.QuantityBasedPricing
                             Return _indirectFlowEvatDef.Value
                         Case Else
                             Return _indirectFlowEvatDef.FixedCharge + (_indirectFlowEvatDef.Value * _indirectFlowEvatDef.Flow.Quantity)
                     End Select
                 Else
                     Select Case _directFlowEvatDef.PricingType
-                        Case PricingTypeEnum.BlockVolumetric
+                        Case PricingTypeEnum.QuantityBasedPricing
                             Return _directFlowEvatDef.Value
                         Case Else
                             Return _directFlowEvatDef.FixedCharge + (_directFlowEvatDef.Value * _directFlowEvatDef.Flow.Quantity)
@@ -698,7 +698,7 @@ Public Class uctSystemSummary
         Public Property UnitCost() As String
             Get
                 If IsPartial Then
-                    If _indirectFlowEvatDef.PricingType = PricingTypeEnum.FixedVolumetric Then
+                    If _indirectFlowEvatDef.PricingType = PricingTypeEnum.FlatPricing Then
                         Return CStr(_indirectFlowEvatDef.Value)
                     Else
                         Dim result As String = ""
@@ -709,7 +709,7 @@ Public Class uctSystemSummary
                     End If
                 End If
 
-                If _directFlowEvatDef.PricingType = PricingTypeEnum.FixedVolumetric Then
+                If _directFlowEvatDef.PricingType = PricingTypeEnum.FlatPricing Then
                     Return CStr(_directFlowEvatDef.Value)
                 Else
                     Dim result As String = ""
@@ -890,7 +890,7 @@ Public Class uctSystemSummary
             op_and_maintCost = 0
             'Investment Cost
             For Each invCost As PhaseEvatDefinition.InvestmentCost In phaseEva.InvestmentCosts
-                Dim invCostVal As Double = invCost.InvestmentCost
+                Dim invCostVal As Double = invCost.InvCost
                 Dim invIntRate As Double = invCost.InvInterestRate
                 Dim invLifetime As Integer = invCost.InvLifetime
                 If invIntRate <= 0.000001 Then
@@ -906,8 +906,8 @@ Public Class uctSystemSummary
             'Flow Costs
             For Each flowEva As FlowEvatDefinition In phaseEva.FlowCosts
                 Dim resDef As ResourceEvatDefinition = theModel.GetResourceEvatDefinitionByResource(flowEva.Flow.Resource)
-                If resDef.ContainsResourceType(ResourceTypeEnum.Costs) Then
-                    If resDef.ContainsResourceType(ResourceTypeEnum.MarketableWater) Then
+                If resDef.ContainsResourceType(ResourceTypeEnum.ProductiveInput) Then
+                    If resDef.ContainsResourceType(ResourceTypeEnum.Water) Then
                         op_and_maintCost += (flowEva.Flow.Quantity * flowEva.WaterImportCost)
                     Else
                         op_and_maintCost += (flowEva.Flow.Quantity * flowEva.Value)
@@ -918,7 +918,7 @@ Public Class uctSystemSummary
             'Flow Benefits
             For Each flowEva As FlowEvatDefinition In phaseEva.FlowBenefits
                 Dim resDef As ResourceEvatDefinition = theModel.GetResourceEvatDefinitionByResource(flowEva.Flow.Resource)
-                If resDef.ContainsResourceType(ResourceTypeEnum.CostOffset) Then
+                If resDef.ContainsResourceType(ResourceTypeEnum.Emission) Then
                     op_and_maintCost += (flowEva.Flow.Quantity * flowEva.Value)
                 End If
             Next
@@ -931,7 +931,7 @@ Public Class uctSystemSummary
         For Each phaseEva As PhaseEvatDefinition In theModel.PhaseCostDefinitions()
             For Each flowEva As FlowEvatDefinition In phaseEva.FlowBenefits
                 Dim resDef As ResourceEvatDefinition = theModel.GetResourceEvatDefinitionByResource(flowEva.Flow.Resource)
-                If resDef.ContainsResourceType(ResourceTypeEnum.Revenues) Then
+                If resDef.ContainsResourceType(ResourceTypeEnum.Product) Then
                     RevenuesTotal += (flowEva.Flow.Quantity * flowEva.Value)
                     ToWaterMarketFlowFound = True
                 End If
@@ -942,7 +942,7 @@ Public Class uctSystemSummary
             If ToWaterMarketFlowFound Then
                 For Each flowEval As FlowEvatDefinition In phaseEva.FlowCosts
                     Dim resDef As ResourceEvatDefinition = theModel.GetResourceEvatDefinitionByResource(flowEval.Flow.Resource)
-                    If resDef.ContainsResourceType(ResourceTypeEnum.MarketableWater) Then
+                    If resDef.ContainsResourceType(ResourceTypeEnum.Water) Then
                         ImportsToWaterMarketTotal += flowEval.Flow.Quantity
                     End If
                 Next

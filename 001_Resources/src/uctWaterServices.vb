@@ -236,10 +236,10 @@ Public Class uctWaterServices
                 Else
                     flowEvatDef = gDI.DirectFlowEvatDef
                 End If
-                If flowEvatDef.PricingType = PricingTypeEnum.Block_Volumetric Then
+                If flowEvatDef.PricingType = PricingTypeEnum.QuantityBasedPricing Then
                     e.RepositoryItem = btnRepositoryEditWaterRatesOut
                     e.Column.ShowButtonMode = DevExpress.XtraGrid.Views.Base.ShowButtonModeEnum.ShowAlways
-                ElseIf flowEvatDef.PricingType = PricingTypeEnum.Fixed_Volumetric Then
+                ElseIf flowEvatDef.PricingType = PricingTypeEnum.FlatPricing Then
                     e.RepositoryItem = txtEditExpCost
                     e.Column.ShowButtonMode = DevExpress.XtraGrid.Views.Base.ShowButtonModeEnum.Default
                 End If
@@ -256,10 +256,10 @@ Public Class uctWaterServices
                 Else
                     flowEvatDef = gDI.DirectFlowEvatDef
                 End If
-                If flowEvatDef.PricingType = PricingTypeEnum.Block_Volumetric Then
+                If flowEvatDef.PricingType = PricingTypeEnum.QuantityBasedPricing Then
                     e.RepositoryItem = btnRepositoryEditWaterRatesIn
                     e.Column.ShowButtonMode = DevExpress.XtraGrid.Views.Base.ShowButtonModeEnum.ShowAlways
-                ElseIf flowEvatDef.PricingType = PricingTypeEnum.Fixed_Volumetric Then
+                ElseIf flowEvatDef.PricingType = PricingTypeEnum.FlatPricing Then
                     e.RepositoryItem = txtEditRevCost
                     e.Column.ShowButtonMode = DevExpress.XtraGrid.Views.Base.ShowButtonModeEnum.Default
                 End If
@@ -274,7 +274,7 @@ Public Class uctWaterServices
         Select Case fName
             Case "colExpUnitRate"
                 Dim gDI As ReportHelper.ExpendituresAndRevenues_GridDataItem = grdViewExpenditures.GetFocusedRow()
-                If gDI.DirectFlowEvatDef.PricingType = PricingTypeEnum.Block_Volumetric Then
+                If gDI.DirectFlowEvatDef.PricingType = PricingTypeEnum.QuantityBasedPricing Then
                     e.Cancel = True
                 End If
         End Select
@@ -285,7 +285,7 @@ Public Class uctWaterServices
         Select Case fName
             Case "colRevUnitRate"
                 Dim gDI As ReportHelper.ExpendituresAndRevenues_GridDataItem = grdViewRevenues.GetFocusedRow()
-                If gDI.DirectFlowEvatDef.PricingType = PricingTypeEnum.Block_Volumetric Then
+                If gDI.DirectFlowEvatDef.PricingType = PricingTypeEnum.QuantityBasedPricing Then
                     e.Cancel = True
                 End If
         End Select

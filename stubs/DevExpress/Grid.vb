@@ -123,7 +123,7 @@ Namespace DevExpress.XtraGrid.Columns
     Public Class OptionsColumn
         Public Property AllowEdit As Boolean = True
         Public Property AllowSize As Boolean = True
-        Public Property AllowSort As Boolean = True
+        Public Property AllowSort As DefaultBoolean = DefaultBoolean.Default
         Public Property [ReadOnly] As Boolean
     End Class
 

@@ -16,6 +16,12 @@ Namespace DevExpress.Utils
         Custom = 3
     End Enum
 
+    Public Enum DefaultBoolean
+        [True] = 0
+        [False] = 1
+        [Default] = 2
+    End Enum
+
     Public Enum EditorShowMode
         [Default] = 0
         MouseDown = 1
