@@ -294,6 +294,11 @@ Partial Public Class frmMain
 
                 Try
                     Me.LoadModelFromString(System.IO.File.ReadAllText(files(0)))
+                    ' As File > Open does after a successful load.
+                    Me.modelFileName = files(0)
+                    Me.modelModified = False
+                    Me.modelXMLString = System.IO.File.ReadAllText(files(0))
+                    ResetEnvironment()
                     Exit Try
                 Catch em As Exception
                     ' The previous model is reloaded first and the environment reset afterwards,

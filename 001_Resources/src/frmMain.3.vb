@@ -402,7 +402,7 @@ Partial Public Class frmMain
                 DiagramView.Diagram = Diagram
                 UpdateDiagramStages(Diagram)
                 Dim tpage As TabPage
-                For Each tpage In tabSpecification.TabPages
+                For Each tpage In tabSpecification.TabPages.Cast(Of TabPage).ToArray
                     tabSpecification.TabPages.Remove(tpage)
                 Next
 
@@ -431,7 +431,7 @@ Partial Public Class frmMain
                 DiagramView.Diagram = DiagramActors
                 UpdateDiagramActors(DiagramActors)
                 Dim tpage As TabPage
-                For Each tpage In tabSpecification.TabPages
+                For Each tpage In tabSpecification.TabPages.Cast(Of TabPage).ToArray
                     tabSpecification.TabPages.Remove(tpage)
                 Next
 

@@ -1,0 +1,62 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' Drives frmMain and its dialogs in the tests the way a user would.
+''' </summary>
+Friend Module FormDriver
+
+    Public ReadOnly ExampleFile As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Irrigation.pmf")
+
+    ''' <summary>
+    ''' A fresh copy of the example model in the temp folder.
+    ''' </summary>
+    Public Function CopyOfExample() As String
+        Dim fileName As String = Path.Combine(Path.GetTempPath, "Irrigation " & Guid.NewGuid.ToString("N") & ".pmf")
+        File.Copy(ExampleFile, fileName)
+        Return fileName
+    End Function
+
+    Public Function ShowMainForm() As frmMain
+        Dim form As New frmMain
+        form.Show()
+        Application.DoEvents()
+        Return form
+    End Function
+
+    ''' <summary>
+    ''' Drops the files on the diagram view.
+    ''' </summary>
+    Public Sub DropFiles(form As frmMain, ParamArray files As String())
+        Dim data As New DataObject(DataFormats.FileDrop, files)
+        Dim e As New DragEventArgs(data, 0, 0, 0, DragDropEffects.Link, DragDropEffects.Link)
+        GetType(Control).GetMethod("OnDragDrop", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.DiagramView, {e})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action while answering every dialog it opens (message boxes included) with the
+    ''' given result; returns the titles of the dialogs answered.
+    ''' </summary>
+    Public Function AnswerDialogs(result As DialogResult, action As Action) As List(Of String)
+        Dim answered As New List(Of String)
+        Dim mainForms As Form() = Application.OpenForms.Cast(Of Form).ToArray
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                       If f.Modal AndAlso Not mainForms.Contains(f) Then
+                                           answered.Add(f.Text)
+                                           f.DialogResult = result
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Dispose()
+        End Try
+        Return answered
+    End Function
+
+End Module
