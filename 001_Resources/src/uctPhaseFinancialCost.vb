@@ -114,7 +114,7 @@ Public Class uctPhaseFinancialCost
         Populate(theModel, thePhase)
     End Sub
 
-    Private Sub grdView_CellValueChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs)
+    Private Sub grdView_CellValueChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs) Handles grdViewCosts.CellValueChanged, grdViewEmissionCosts.CellValueChanged
         RaiseEvent ModelModified()
     End Sub
 

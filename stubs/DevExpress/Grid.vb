@@ -546,7 +546,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Private Function DisplayText(rowHandle As Integer, column As GridColumn) As String
             Dim item As RepositoryItem = EditorFor(rowHandle, column)
             Dim buttonEdit As RepositoryItemButtonEdit = TryCast(item, RepositoryItemButtonEdit)
-            If buttonEdit IsNot Nothing AndAlso buttonEdit.TextEditStyle = XtraEditors.Controls.TextEditStyles.HideTextEditor AndAlso Not TypeOf item Is RepositoryItemComboBox Then
+            If buttonEdit IsNot Nothing AndAlso buttonEdit.TextEditStyle <> XtraEditors.Controls.TextEditStyles.Standard AndAlso Not TypeOf item Is RepositoryItemComboBox Then
                 Return ButtonText(buttonEdit)
             End If
             Dim value As Object = GetRowCellValue(rowHandle, column)
@@ -617,6 +617,12 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If e.Button <> MouseButtons.Left OrElse Not IsDataRow(e.RowIndex) OrElse e.ColumnIndex < 0 Then Exit Sub
             _focusedRow = e.RowIndex
             _focusedColumn = Table.Columns(e.ColumnIndex).Tag
+            ' The editor opens once the table has finished with the click, because what the editor
+            ' does may bind new rows.
+            _grid.BeginInvoke(New MethodInvoker(AddressOf ShowEditorAfterClick))
+        End Sub
+
+        Private Sub ShowEditorAfterClick()
             ShowEditor()
             ' A click on a button cell presses its button.
             If TypeOf _editor Is Button Then CType(_editor, Button).PerformClick()
@@ -655,8 +661,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
                                                          End Sub
                 editor = box
             ElseIf TypeOf item Is RepositoryItemButtonEdit Then
-                Dim button As New Button With {.Text = ButtonText(item)}
-                If CType(item, RepositoryItemButtonEdit).TextEditStyle <> XtraEditors.Controls.TextEditStyles.HideTextEditor Then button.Text = DisplayText(row, column)
+                Dim button As New Button With {.Text = DisplayText(row, column)}
                 AddHandler button.Click, Sub() item.RaiseClick(button)
                 editor = button
             Else

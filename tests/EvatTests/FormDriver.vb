@@ -35,6 +35,51 @@ Friend Module FormDriver
     End Sub
 
     ''' <summary>
+    ''' Clicks the stage's container on the diagram shown.
+    ''' </summary>
+    Public Sub ClickStage(form As frmMain, phaseId As String)
+        Dim container As MindFusion.Diagramming.DiagramNode = form.DiagramView.Diagram.Nodes.First(Function(n) TypeOf n Is MindFusion.Diagramming.ContainerNode AndAlso If(TypeOf n.Tag Is Phase, CType(n.Tag, Phase).Id, n.Tag.ToString) = phaseId)
+        form.DiagramView.Diagram.RaiseClicked(container, container.GetCenter, MindFusion.Diagramming.MouseButton.Left)
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Opens the cell's editor, types the text and presses Enter.
+    ''' </summary>
+    Public Sub EditCell(view As DevExpress.XtraGrid.Views.Grid.GridView, rowHandle As Integer, fieldName As String, text As String)
+        view.FocusedRowHandle = rowHandle
+        view.FocusedColumn = view.Columns.ColumnByFieldName(fieldName)
+        view.ShowEditor()
+        Dim editor As TextBox = view.GridControl.Controls.OfType(Of TextBox).Single
+        editor.Text = text
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(editor, {New KeyEventArgs(Keys.Enter)})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' The control and every control inside it.
+    ''' </summary>
+    Public Iterator Function Descendants(control As Control) As IEnumerable(Of Control)
+        Yield control
+        For Each child As Control In control.Controls
+            For Each c As Control In Descendants(child)
+                Yield c
+            Next
+        Next
+    End Function
+
+    ''' <summary>
+    ''' The rows a grid shows.
+    ''' </summary>
+    Public Function Rows(Of T)(view As DevExpress.XtraGrid.Views.Grid.GridView) As List(Of T)
+        Dim result As New List(Of T)
+        While view.GetRow(result.Count) IsNot Nothing
+            result.Add(CType(view.GetRow(result.Count), T))
+        End While
+        Return result
+    End Function
+
+    ''' <summary>
     ''' Runs the action while answering every dialog it opens (message boxes included) with the
     ''' given result; returns the titles of the dialogs answered.
     ''' </summary>
