@@ -360,7 +360,10 @@ Partial Public Class frmMain
             Dim ownerActor As Actor = selectedOwnership.Actor
             selectedOwnership.Actor = Nothing
             ownerActor.RemoveOwnership(selectedOwnership)
+            modelModified = True
         End If
+        RepopulateTrvActors()
+        RepopulateTrvPhases()
 
         ' GetNodeCount(True) counts nested nodes too, so the grid is cleared only when the tree is
         ' completely empty.

@@ -320,7 +320,7 @@ Public Class uctWaterServices
             Dim gDIList As List(Of ReportHelper.ExpendituresAndRevenues_GridDataItem) = gDI.GetPartialWith()
             gDIList.Remove(gDI)
             For Each x As ReportHelper.ExpendituresAndRevenues_GridDataItem In gDIList
-                EquateFlowEvatDef(x.DirectFlowEvatDef, baseFlowEvatDef)
+                EquateFlowEvatDef(baseFlowEvatDef, x.DirectFlowEvatDef)
             Next
         Else
             ' For a direct row, the edited direct definition is copied onto the row's indirect
@@ -330,7 +330,7 @@ Public Class uctWaterServices
             Dim flowEvatdefList As List(Of FlowEvatDefinition) = gDI.GetCombinedWith()
             flowEvatdefList.Remove(baseFlowEvatDef)
             For Each flowEvatDef As FlowEvatDefinition In flowEvatdefList
-                EquateFlowEvatDef(flowEvatDef, baseFlowEvatDef)
+                EquateFlowEvatDef(baseFlowEvatDef, flowEvatDef)
             Next
         End If
     End Sub

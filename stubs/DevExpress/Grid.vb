@@ -403,7 +403,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Friend Sub SetRows(rows As IList)
             HideEditor()
             _rows = If(rows, New List(Of Object))
-            _focusedRow = If(_rows.Count > 0, 0, InvalidRowHandle)
+            ' The focused row stays where it was while there is a row there.
+            If Not IsDataRow(_focusedRow) Then _focusedRow = If(_rows.Count > 0, 0, InvalidRowHandle)
             Rebuild()
         End Sub
 

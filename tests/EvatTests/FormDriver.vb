@@ -84,14 +84,23 @@ Friend Module FormDriver
     ''' given result; returns the titles of the dialogs answered.
     ''' </summary>
     Public Function AnswerDialogs(result As DialogResult, action As Action) As List(Of String)
-        Dim answered As New List(Of String)
+        Return WithDialogs(Sub(dialog) dialog.DialogResult = result, action)
+    End Function
+
+    ''' <summary>
+    ''' Runs the action and hands each dialog it opens to the handler once; returns their titles.
+    ''' </summary>
+    Public Function WithDialogs(handler As Action(Of Form), action As Action) As List(Of String)
+        Dim handled As New List(Of Form)
+        Dim titles As New List(Of String)
         Dim mainForms As Form() = Application.OpenForms.Cast(Of Form).ToArray
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
-                                       If f.Modal AndAlso Not mainForms.Contains(f) Then
-                                           answered.Add(f.Text)
-                                           f.DialogResult = result
+                                       If f.Modal AndAlso f.Visible AndAlso Not mainForms.Contains(f) AndAlso Not handled.Contains(f) Then
+                                           handled.Add(f)
+                                           titles.Add(f.Text)
+                                           handler(f)
                                        End If
                                    Next
                                End Sub
@@ -101,7 +110,15 @@ Friend Module FormDriver
         Finally
             timer.Dispose()
         End Try
-        Return answered
+        Return titles
     End Function
+
+    ''' <summary>
+    ''' Raises a protected On... event method of a control, as the user's action would.
+    ''' </summary>
+    Public Sub Raise(control As Object, method As String, e As EventArgs)
+        control.GetType.GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, {e})
+        Application.DoEvents()
+    End Sub
 
 End Module
