@@ -561,6 +561,8 @@ Partial Public Class frmMain
             ' One ActorProps instance is reused. It is redefined for the chosen actor before being
             ' handed to the property grid.
             Me.selActorProps.Define(e.Node.Tag)
+            ' Mono's PropertyGrid shows the same object again only when it is set anew.
+            Me.PropertyGrid.SelectedObject = Nothing
             Me.PropertyGrid.SelectedObject = Me.selActorProps
             Dim cActor As Actor = e.Node.Tag
             'show
@@ -591,6 +593,7 @@ Partial Public Class frmMain
         ' clear the diagram selection.
         If TypeOf e.Node.Tag Is ResourceEvatDefinition Then
             Me.selResourceProps.Define(CType(e.Node.Tag, ResourceEvatDefinition))
+            Me.PropertyGrid.SelectedObject = Nothing
             Me.PropertyGrid.SelectedObject = Me.selResourceProps
             Dim cResource As ALNETO.ProcessNetwork.Resource = CType(e.Node.Tag, ResourceEvatDefinition).Resource
 

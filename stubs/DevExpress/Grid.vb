@@ -541,6 +541,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 Next
                 If OptionsView.ShowFooter Then Table.Rows(_rows.Count).Cells(tc.Index).Value = FooterText(c)
             Next
+            If TypeOf _editor Is Button AndAlso IsDataRow(_editorRow) Then _editor.Text = DisplayText(_editorRow, _editorColumn)
             ShowFocus()
         End Sub
 
