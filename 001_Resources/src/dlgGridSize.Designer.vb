@@ -18,13 +18,13 @@ Partial Class dlgGridSize
         '
         Me.lblSizeX.Location = New System.Drawing.Point(12, 15)
         Me.lblSizeX.Name = "lblSizeX"
-        Me.lblSizeX.Size = New System.Drawing.Size(90, 20)
+        Me.lblSizeX.Size = New System.Drawing.Size(98, 20)
         Me.lblSizeX.Text = "Horizontal (mm):"
         '
         'numSizeX
         '
         Me.numSizeX.DecimalPlaces = 1
-        Me.numSizeX.Location = New System.Drawing.Point(110, 12)
+        Me.numSizeX.Location = New System.Drawing.Point(112, 12)
         Me.numSizeX.Minimum = New Decimal(New Integer() {1, 0, 0, 65536})
         Me.numSizeX.Maximum = New Decimal(New Integer() {100, 0, 0, 0})
         Me.numSizeX.Name = "numSizeX"
@@ -35,13 +35,13 @@ Partial Class dlgGridSize
         '
         Me.lblSizeY.Location = New System.Drawing.Point(12, 45)
         Me.lblSizeY.Name = "lblSizeY"
-        Me.lblSizeY.Size = New System.Drawing.Size(90, 20)
+        Me.lblSizeY.Size = New System.Drawing.Size(98, 20)
         Me.lblSizeY.Text = "Vertical (mm):"
         '
         'numSizeY
         '
         Me.numSizeY.DecimalPlaces = 1
-        Me.numSizeY.Location = New System.Drawing.Point(110, 42)
+        Me.numSizeY.Location = New System.Drawing.Point(112, 42)
         Me.numSizeY.Minimum = New Decimal(New Integer() {1, 0, 0, 65536})
         Me.numSizeY.Maximum = New Decimal(New Integer() {100, 0, 0, 0})
         Me.numSizeY.Name = "numSizeY"

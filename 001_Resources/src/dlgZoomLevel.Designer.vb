@@ -15,12 +15,12 @@ Partial Class dlgZoomLevel
         '
         Me.lblZoomLevel.Location = New System.Drawing.Point(12, 15)
         Me.lblZoomLevel.Name = "lblZoomLevel"
-        Me.lblZoomLevel.Size = New System.Drawing.Size(90, 20)
+        Me.lblZoomLevel.Size = New System.Drawing.Size(98, 20)
         Me.lblZoomLevel.Text = "Zoom level (%):"
         '
         'numZoomLevel
         '
-        Me.numZoomLevel.Location = New System.Drawing.Point(110, 12)
+        Me.numZoomLevel.Location = New System.Drawing.Point(112, 12)
         Me.numZoomLevel.Minimum = New Decimal(New Integer() {10, 0, 0, 0})
         Me.numZoomLevel.Maximum = New Decimal(New Integer() {1000, 0, 0, 0})
         Me.numZoomLevel.Name = "numZoomLevel"
