@@ -199,7 +199,7 @@ Public Class ReportHelper
 
                 For Each gridFlowDef As FlowEvatDefinition In Model.GetPhaseCostDefinitionByPhase(currPhase).FlowCosts
                     Dim resEvatDefinition As ResourceEvatDefinition = Model.GetResourceEvatDefinitionByResource(gridFlowDef.Flow.Resource)
-                    ' Inputs are flow costs whose resource is marked ImportCost. UpdateAnnualCosts
+                    ' Inputs are flow costs whose resource is marked ProductiveInput. UpdateAnnualCosts
                     ' uses the same filter.
                     If resEvatDefinition.ContainsResourceType(ResourceTypeEnum.ProductiveInput) Then
                         gridDataItems.Add(New EVATFinancialCostGridDataItem(gridFlowDef, Model))
@@ -243,7 +243,7 @@ Public Class ReportHelper
                 For Each gridFlowDef As FlowEvatDefinition In Model.GetPhaseCostDefinitionByPhase(currPhase).FlowBenefits
                     Dim resEvatDefinition As ResourceEvatDefinition = Model.GetResourceEvatDefinitionByResource(gridFlowDef.Flow.Resource)
                     ' Emission costs come from the stage's flow benefits, filtered by
-                    ' EmissionCost. A resource marked both EmissionCost and Income appears here
+                    ' Emission. A resource marked both Emission and Product appears here
                     ' and in the Income table.
                     If resEvatDefinition.ContainsResourceType(ResourceTypeEnum.Emission) Then
                         gridDataFinancialBenefitItems.Add(New EVATFinancialCostGridDataItem(gridFlowDef, Model))
@@ -456,7 +456,7 @@ Public Class ReportHelper
 
 
     ''' <summary>
-    ''' Sums quantity × unit value over the stage's flow benefits whose resource is marked Income.
+    ''' Sums quantity × unit value over the stage's flow benefits whose resource is marked Product.
     ''' Example: 200 units at 3.50 give 700. These are the same rows the report's Income table
     ''' lists.
     ''' </summary>
@@ -573,7 +573,7 @@ Public Class ReportHelper
     ''' <summary>
     ''' One row of the input-cost or emission-cost grid, and edits write through to the flow
     ''' definition. The unit cost comes from WaterImportCost for water-service resources and from
-    ''' Value otherwise. It is 0 when the resource is marked neither ImportCost nor EmissionCost,
+    ''' Value otherwise. It is 0 when the resource is marked neither ProductiveInput nor Emission,
     ''' and in that case the setter does nothing.
     ''' </summary>
     Public Class EVATFinancialCostGridDataItem
@@ -1535,7 +1535,7 @@ Public Class ReportHelper
                 For Each gridFlowDef As FlowEvatDefinition In currPhaseDefinition.FlowCosts
                     Dim flow As FlowDefinition = gridFlowDef.Flow
                     Dim flowResEvatDef As ResourceEvatDefinition = theModel.GetResourceEvatDefinitionByResource(flow.Resource)
-                    ' Only resources marked WaterService are traded between actors.
+                    ' Only resources marked Water are traded between actors.
                     If flowResEvatDef.ContainsResourceType(ResourceTypeEnum.Water) Then
                         For Each otherActor As Actor In actors
                             For Each otherOwnership As Ownership In otherActor.ownerships

@@ -75,7 +75,7 @@ Public Class uctSystemSummary
         End Property
 
         ''' <summary>
-        ''' Fixed O&amp;M plus priced input flows. Only flows whose resource carries the Costs type
+        ''' Fixed O&amp;M plus priced input flows. Only flows whose resource carries the ProductiveInput type
         ''' count. Marketable water among them is priced at WaterImportCost instead of Value.
         ''' </summary>
         Public ReadOnly Property StageOpAndMaintCost() As Double
@@ -93,7 +93,7 @@ Public Class uctSystemSummary
                         End If
                     End If
                 Next
-                ' CostOffset benefits are added with the same sign as costs, so an offset lowers
+                ' Emission benefits are added with the same sign as costs, so an offset lowers
                 ' the total only when its Value is negative.
                 For Each flowBenDef As FlowEvatDefinition In _model.GetPhaseCostDefinitionByPhase(_phase).FlowBenefits
                     Dim resDef As ResourceEvatDefinition = _model.GetResourceEvatDefinitionByResource(flowBenDef.Flow.Resource)
@@ -108,7 +108,7 @@ Public Class uctSystemSummary
         End Property
 
         ''' <summary>
-        ''' Gross income counts only benefit flows whose resource carries the Revenues type, at
+        ''' Gross income counts only benefit flows whose resource carries the Product type, at
         ''' Quantity * Value; for example, 2000 units at 0.25 give 500.
         ''' </summary>
         Public ReadOnly Property StageIncome() As Double
@@ -937,7 +937,7 @@ Public Class uctSystemSummary
                 End If
             Next
 
-            ' Imports are counted only for phases with at least one Revenues benefit. The flag is
+            ' Imports are counted only for phases with at least one Product benefit. The flag is
             ' reset for each phase below.
             If ToWaterMarketFlowFound Then
                 For Each flowEval As FlowEvatDefinition In phaseEva.FlowCosts
