@@ -608,4 +608,12 @@ Partial Public Class frmMain
         disableTreesSelectEvents = False
     End Sub
 
+    Private Sub txtDescription_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDescription.Leave
+        ' The Tag holds the actor or resource whose description is shown.
+        Dim cEntity As Entity = TryCast(Me.txtDescription.Tag, Entity)
+        If cEntity Is Nothing OrElse cEntity.Description = Me.txtDescription.Text Then Exit Sub
+        cEntity.Description = Me.txtDescription.Text
+        modelModified = True
+    End Sub
+
 End Class

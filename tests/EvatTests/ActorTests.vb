@@ -51,6 +51,28 @@ Public Class ActorTests
     End Sub
 
     <Fact>
+    Public Sub TypedDescriptionStaysWithTheActorAndIsSaved()
+        Dim fileName As String = CopyOfExample()
+        Using form As frmMain = ShowMainForm()
+            DropFiles(form, fileName)
+            form.trvActors.SelectedNode = form.trvActors.Nodes(0)
+            Assert.True(form.txtDescription.Focus())
+            form.txtDescription.Text = "Runs the RO plant"
+            Assert.True(form.trvActors.Focus())
+            form.trvActors.SelectedNode = form.trvActors.Nodes(1)
+            form.trvActors.SelectedNode = form.trvActors.Nodes(0)
+            Assert.Equal("Runs the RO plant", form.txtDescription.Text)
+            form.StripButtonSave.PerformClick()
+        End Using
+
+        Using form As frmMain = ShowMainForm()
+            DropFiles(form, fileName)
+            form.trvActors.SelectedNode = form.trvActors.Nodes(0)
+            Assert.Equal("Runs the RO plant", form.txtDescription.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub WaterServicesShowTheActorsExpendituresAndRevenues()
         Using form As frmMain = ShowMainForm()
             DropFiles(form, ExampleFile)
