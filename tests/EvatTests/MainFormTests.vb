@@ -17,4 +17,41 @@ Public Class MainFormTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ViewMenuSetsGridAndZoom()
+        Using form As frmMain = ShowMainForm()
+            DropFiles(form, ExampleFile)
+            Dim grid As Boolean = form.Diagram.ShowGrid
+            form.MenuItemShowGrid.PerformClick()
+            Assert.Equal(Not grid, form.Diagram.ShowGrid)
+            Assert.Equal(Not grid, form.MenuItemShowGrid.Checked)
+            form.MenuItemShowGrid.PerformClick()
+            Assert.Equal(grid, form.MenuItemShowGrid.Checked)
+            Dim snap As Boolean = form.Diagram.AlignToGrid
+            form.MenuItemSnapToGrid.PerformClick()
+            Assert.Equal(Not snap, form.Diagram.AlignToGrid)
+            Assert.Equal(Not snap, form.MenuItemSnapToGrid.Checked)
+
+            WithDialogs(Sub(dialog)
+                            CType(dialog, dlgGridSize).numSizeX.Value = 8
+                            CType(dialog, dlgGridSize).numSizeY.Value = 6
+                            CType(dialog, dlgGridSize).btnOK.PerformClick()
+                        End Sub, Sub() form.MenuItemGridSize.PerformClick())
+            Assert.Equal({8.0F, 6.0F}, {form.Diagram.GridSizeX, form.Diagram.GridSizeY})
+
+            WithDialogs(Sub(dialog)
+                            CType(dialog, dlgZoomLevel).numZoomLevel.Value = 11
+                            CType(dialog, dlgZoomLevel).btnOK.PerformClick()
+                        End Sub, Sub() form.MenuItemZoomLevel.PerformClick())
+            Assert.Equal(11, form.DiagramView.ZoomFactor)
+            Assert.True(form.MenuItemZoomOut.Enabled)
+
+            ' Zooming out below the lowest zoom stops at 10 and disables Zoom Out.
+            form.StripButtonZoomOut.PerformClick()
+            Assert.Equal(10, form.DiagramView.ZoomFactor)
+            Assert.False(form.MenuItemZoomOut.Enabled)
+            Assert.False(form.StripButtonZoomOut.Enabled)
+        End Using
+    End Sub
+
 End Class
