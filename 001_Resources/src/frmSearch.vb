@@ -13,4 +13,16 @@ Public Class frmSearch
     Public theView As DiagramView
     Public theModel As EvatModel
 
+    ''' <summary>
+    ''' frmMain shows and at once hides this form only to have it ready. Under a window manager
+    ''' Mono can map the window after the hide, so that first show only creates the window.
+    ''' </summary>
+    Protected Overrides Sub SetVisibleCore(value As Boolean)
+        If value AndAlso Not IsHandleCreated Then
+            CreateHandle()
+            Return
+        End If
+        MyBase.SetVisibleCore(value)
+    End Sub
+
 End Class
