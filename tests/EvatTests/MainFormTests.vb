@@ -33,15 +33,17 @@ Public Class MainFormTests
             Assert.Equal(Not snap, form.MenuItemSnapToGrid.Checked)
 
             WithDialogs(Sub(dialog)
-                            CType(dialog, dlgGridSize).numSizeX.Value = 8
-                            CType(dialog, dlgGridSize).numSizeY.Value = 6
-                            CType(dialog, dlgGridSize).btnOK.PerformClick()
+                            Dim gridSize As dlgGridSize = dialog
+                            gridSize.numSizeX.Value = 8
+                            gridSize.numSizeY.Value = 6
+                            gridSize.btnOK.PerformClick()
                         End Sub, Sub() form.MenuItemGridSize.PerformClick())
             Assert.Equal({8.0F, 6.0F}, {form.Diagram.GridSizeX, form.Diagram.GridSizeY})
 
             WithDialogs(Sub(dialog)
-                            CType(dialog, dlgZoomLevel).numZoomLevel.Value = 11
-                            CType(dialog, dlgZoomLevel).btnOK.PerformClick()
+                            Dim zoomLevel As dlgZoomLevel = dialog
+                            zoomLevel.numZoomLevel.Value = 11
+                            zoomLevel.btnOK.PerformClick()
                         End Sub, Sub() form.MenuItemZoomLevel.PerformClick())
             Assert.Equal(11, form.DiagramView.ZoomFactor)
             Assert.True(form.MenuItemZoomOut.Enabled)
