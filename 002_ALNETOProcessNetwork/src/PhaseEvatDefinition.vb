@@ -443,6 +443,8 @@ Public Class PhaseEvatDefinition
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub createCostFlows()
+        ' A definition made without a phase has no flows.
+        If _phase Is Nothing Then Exit Sub
         For Each n As Node In _phase.Nodes
             If TypeOf n Is Junction Then
                 ' One-to-one junctions are skipped as nodes. Their flows are picked up from the
@@ -480,6 +482,8 @@ nextNode:
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub createBenefitFlows()
+        ' A definition made without a phase has no flows.
+        If _phase Is Nothing Then Exit Sub
         For Each n As Node In _phase.Nodes
             If TypeOf n Is Junction Then
                 If CType(n, Junction).IsOneToOne Then
