@@ -1070,7 +1070,7 @@ Public Class ReportHelper
                         Return _indirectFlowEvatDef.Value
                     Else
                         Dim result As String = ""
-                        For Each indirectRangeValue In _directFlowEvatDef.RangeValues
+                        For Each indirectRangeValue In _indirectFlowEvatDef.RangeValues
                             result += " ["
                             ' Min and Max use default conversion with the current culture. Only
                             ' Value gets the "#,0.00" format.
@@ -1576,10 +1576,11 @@ Public Class ReportHelper
                                                 Dim phasesAreDifferent As Boolean = False
                                                 Dim partialInFlow As Boolean = False
                                                 Dim partialOutFlow As Boolean = False
-                                                ' The flags are reassigned for every row. After the
-                                                ' loop they hold the comparison with the last row in
-                                                ' the list. With an empty list they all stay False,
-                                                ' so the new row is added below.
+                                                Dim merged As Boolean = False
+                                                ' The flags are reassigned for every row; merged
+                                                ' records a row found anywhere with the same outgoing
+                                                ' link. With an empty list they all stay False, so
+                                                ' the new row is added below.
                                                 For Each row As ExpendituresAndRevenues_GridDataItem In gridExpenditureData
 
                                                     If Not IndirectFlowEvatDef.IndirectFlowEvatDef Is Nothing AndAlso
@@ -1590,6 +1591,7 @@ Public Class ReportHelper
                                                         ' already covers this pair of flows. The new item is
                                                         ' not compared with it any further.
                                                         phasesAreDifferent = partialInFlow AndAlso partialOutFlow
+                                                        merged = merged OrElse partialOutFlow
                                                         If phasesAreDifferent Then Continue For
                                                         ' Same incoming link into the junction, but a
                                                         ' different outgoing one, so one supply is shared by
@@ -1618,15 +1620,13 @@ Public Class ReportHelper
                                                     End If
                                                 Next
 
-                                                ' The item is added when it shares only the incoming
-                                                ' link with the last row compared (below), or when
-                                                ' it shares neither link. A shared outgoing link
-                                                ' alone merges it into the existing row instead.
-                                                If (partialInFlow AndAlso Not partialOutFlow) Then
+                                                ' The item is added unless a row shares its outgoing
+                                                ' link, which merges it into that row instead.
+                                                If (partialInFlow AndAlso Not merged) Then
                                                     gridExpenditureData.Add(IndirectFlowEvatDef)
                                                 End If
 
-                                                If ((Not partialInFlow) AndAlso (Not partialOutFlow) AndAlso Not phasesAreDifferent) Then
+                                                If ((Not partialInFlow) AndAlso (Not merged) AndAlso Not phasesAreDifferent) Then
                                                     gridExpenditureData.Add(IndirectFlowEvatDef)
                                                 End If
 
@@ -1688,6 +1688,7 @@ Public Class ReportHelper
                                                 Dim phasesAreDifferent As Boolean = False
                                                 Dim partialOutFlow As Boolean = False
                                                 Dim partialInFlow As Boolean = False
+                                                Dim merged As Boolean = False
                                                 For Each row As ExpendituresAndRevenues_GridDataItem In gridRevenueData
                                                     If Not IndirectFlowEvatDef.IndirectFlowEvatDef Is Nothing AndAlso
                                                                 Not IndirectFlowEvatDef.DirectFlowEvatDef Is Nothing Then
@@ -1699,6 +1700,7 @@ Public Class ReportHelper
                                                         partialOutFlow = (IndirectFlowEvatDef.IndirectFlowEvatDef.Flow.Link.Id = row.IndirectFlowEvatDef.Flow.Link.Id)
                                                         partialInFlow = (IndirectFlowEvatDef.DirectFlowEvatDef.Flow.Link.Id = row.DirectFlowEvatDef.Flow.Link.Id)
                                                         phasesAreDifferent = partialOutFlow AndAlso partialInFlow
+                                                        merged = merged OrElse partialInFlow
                                                         If phasesAreDifferent Then Continue For
                                                         If partialOutFlow AndAlso Not partialInFlow Then
                                                             IndirectFlowEvatDef.IsPartial = partialOutFlow
@@ -1707,7 +1709,7 @@ Public Class ReportHelper
                                                             row.AddPartial(IndirectFlowEvatDef)
                                                         End If
                                                         If partialInFlow AndAlso Not partialOutFlow Then
-                                                            row.AddActorPhase(otherOwnership.Phase.Name, "Source")
+                                                            row.AddActorPhase(otherOwnership.Phase.Name, "Target")
                                                             row.AddCombinedFlowEvatDef(row.IndirectFlowEvatDef)
                                                             row.AddCombinedFlowEvatDef(IndirectFlowEvatDef.IndirectFlowEvatDef)
                                                         End If
@@ -1717,11 +1719,11 @@ Public Class ReportHelper
                                                 ' Same adding rule as for expenditures. A shared
                                                 ' incoming link alone merges the item into the
                                                 ' existing row instead of adding it.
-                                                If partialOutFlow AndAlso Not partialInFlow Then
+                                                If partialOutFlow AndAlso Not merged Then
                                                     gridRevenueData.Add(IndirectFlowEvatDef)
                                                 End If
 
-                                                If Not partialOutFlow AndAlso Not partialInFlow AndAlso Not phasesAreDifferent Then
+                                                If Not partialOutFlow AndAlso Not merged AndAlso Not phasesAreDifferent Then
                                                     gridRevenueData.Add(IndirectFlowEvatDef)
                                                 End If
 

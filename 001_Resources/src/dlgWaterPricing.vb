@@ -259,16 +259,16 @@ Public Class dlgWaterPricing
             Set(value As String)
 
 
-                Dim val As Integer
+                Dim val As Double
                 Dim trimmedValue As String
                 Dim stringValue As String
 
                 ' The entered text may carry the unit, so it is removed before conversion; text
-                ' that CInt cannot convert, including an empty entry, throws here.
+                ' that CDbl cannot convert, including an empty entry, throws here.
                 stringValue = value.Replace("m³", "")
                 trimmedValue = stringValue.Trim()
 
-                val = CInt(trimmedValue)
+                val = CDbl(trimmedValue)
 
                 Dim thisRangeIndex As Integer
 
@@ -294,7 +294,7 @@ Public Class dlgWaterPricing
                                             & _flowEvatDef.RangeValues(thisRangeIndex + 1).Max & "m³")
                 End If
 
-                _priceRange.Max = CInt(trimmedValue)
+                _priceRange.Max = CDbl(trimmedValue)
 
             End Set
         End Property

@@ -221,7 +221,7 @@ Partial Public Class frmMain
                 MenuItemZoomIn.Enabled = True
                 zoomFactor = 10
 
-            Case 12 To 999
+            Case Is < 1000
                 StripButtonZoomOut.Enabled = True
                 MenuItemZoomOut.Enabled = True
                 StripButtonZoomIn.Enabled = True
@@ -291,6 +291,8 @@ Partial Public Class frmMain
         If files.GetLength(0) = 1 Then
 
             If isPmfFile = True Then
+                ' As File > Open does, the user may first save or keep the current model.
+                If Not Me.ValidateModelClose Then Exit Sub
 
                 Try
                     Me.LoadModelFromString(System.IO.File.ReadAllText(files(0)))

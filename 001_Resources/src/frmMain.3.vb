@@ -70,13 +70,12 @@ Partial Public Class frmMain
                             'To make sure tabs are present
                             InsertTabs()
 
-                            ' The phase comes from the shape's own container through GetContainer,
-                            ' not from DiagramItem. Exit For below stops after the first enclosing
-                            ' container.
-                            Diagram.Selection.AddItem(ContainerNode.GetContainer(e.Node))
+                            ' The phase comes from the enclosing container, DiagramItem. Exit For
+                            ' below stops after the first enclosing container.
+                            Diagram.Selection.AddItem(DiagramItem)
 
                             'Get corresponding ALNETO.ProcessNetwork.Phase from diagram tag
-                            Dim cPhase As Phase = ContainerNode.GetContainer(e.Node).Tag
+                            Dim cPhase As Phase = DiagramItem.Tag
 
                             uctPhaseActorSpecificationNew.Populate(model, cPhase)
                             uctFinancialCost.Populate(model, cPhase)
@@ -228,10 +227,10 @@ Partial Public Class frmMain
                             'To make sure tabs are present
                             InsertTabs()
 
-                            DiagramActors.Selection.AddItem(ContainerNode.GetContainer(e.Node))
+                            DiagramActors.Selection.AddItem(DiagramItem)
 
                             'Get corresponding Phase from diagram tag
-                            Dim cPhase As Phase = model.GetPhaseById(ContainerNode.GetContainer(e.Node).Tag)
+                            Dim cPhase As Phase = model.GetPhaseById(DiagramItem.Tag)
 
                             'Find actor associated with this container
                             Dim bFound As Boolean = False
@@ -350,13 +349,12 @@ Partial Public Class frmMain
             Diagram.BackBrush = New MindFusion.Drawing.SolidBrush(dlg.Color)
             DiagramActors.BackBrush = New MindFusion.Drawing.SolidBrush(dlg.Color)
 
-        End If
-
-        '''''''''''''''''''''''''''''''''
-        'save check
-        '''''''''''''''''''''''''''''''''
-        If model.Nodes.Count + model.Links.Count + model.Phases.Count + model.Resources.Count > 0 Then
-            modelModified = True
+            '''''''''''''''''''''''''''''''''
+            'save check
+            '''''''''''''''''''''''''''''''''
+            If model.Nodes.Count + model.Links.Count + model.Phases.Count + model.Resources.Count > 0 Then
+                modelModified = True
+            End If
         End If
     End Sub
 

@@ -299,12 +299,14 @@ Partial Public Class frmMain
 
     Private Function FindOwnershipOnActorsTree(ByVal ownership As Ownership) As TreeNode
         If ownership.Actor Is Nothing Then Return Nothing
-        Return FindChildTreeNode(Me.trvActors.Nodes("ACTOR" & ownership.Actor.Id), "Ownership")
+        ' Every ownership node has the same key, so the node is told by its Tag.
+        Return Me.trvActors.Nodes("ACTOR" & ownership.Actor.Id).Nodes.Find("Ownership", False).FirstOrDefault(Function(n) n.Tag Is ownership)
     End Function
 
     Private Function FindOwnershipOnPhasesTree(ByVal ownership As Ownership) As TreeNode
         If ownership.Phase Is Nothing Then Return Nothing
-        Return FindChildTreeNode(Me.trvPhases.Nodes("PHASE" & ownership.Phase.Id), "Ownership")
+        ' Ownership nodes sit under the phase's Investment and O&M nodes, all with the same key.
+        Return Me.trvPhases.Nodes("PHASE" & ownership.Phase.Id).Nodes.Find("Ownership", True).FirstOrDefault(Function(n) n.Tag Is ownership)
     End Function
 
     Private Function FindResourceEvatDefOnResourcesTree(ByVal resourceEvatDef As ResourceEvatDefinition) As TreeNode
@@ -457,29 +459,31 @@ Partial Public Class frmMain
 #Region " Open/Save helpers "
 
     Private Function GetFileNameToOpen() As String
-        Dim openFD As New OpenFileDialog()
-        ' RestoreDirectory puts the process's current directory back after the dialog closes.
-        openFD.RestoreDirectory = True
-        openFD.Filter = My.Application.Info.Title & " Files (*.pmf)|*.pmf|All Files (*.*)|*.*"
-        openFD.Title = "Open " & My.Application.Info.ProductName & " File"
+        Using openFD As New OpenFileDialog()
+            ' RestoreDirectory puts the process's current directory back after the dialog closes.
+            openFD.RestoreDirectory = True
+            openFD.Filter = My.Application.Info.Title & " Files (*.pmf)|*.pmf|All Files (*.*)|*.*"
+            openFD.Title = "Open " & My.Application.Info.ProductName & " File"
 
-        ' Cancel returns String.Empty, and every caller treats that as "do nothing".
-        If openFD.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then Return openFD.FileName
+            ' Cancel returns String.Empty, and every caller treats that as "do nothing".
+            If openFD.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then Return openFD.FileName
+        End Using
 
         Return String.Empty
     End Function
 
     Private Function GetFileNameToSave() As String
-        Dim saveFD As New SaveFileDialog()
-        ' Path.GetFileName of Nothing gives Nothing, so an untitled model opens the dialog with no
-        ' suggested name.
-        saveFD.FileName = System.IO.Path.GetFileName(Me.modelFileName)
-        saveFD.RestoreDirectory = True
-        saveFD.Filter = My.Application.Info.Title & " Files (*.pmf)|*.pmf|All Files (*.*)|*.*"
-        saveFD.DefaultExt = "nsf"
-        saveFD.Title = "Save " & My.Application.Info.ProductName & " File"
+        Using saveFD As New SaveFileDialog()
+            ' Path.GetFileName of Nothing gives Nothing, so an untitled model opens the dialog with no
+            ' suggested name.
+            saveFD.FileName = System.IO.Path.GetFileName(Me.modelFileName)
+            saveFD.RestoreDirectory = True
+            saveFD.Filter = My.Application.Info.Title & " Files (*.pmf)|*.pmf|All Files (*.*)|*.*"
+            saveFD.DefaultExt = "pmf"
+            saveFD.Title = "Save " & My.Application.Info.ProductName & " File"
 
-        If saveFD.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then Return saveFD.FileName
+            If saveFD.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then Return saveFD.FileName
+        End Using
 
         Return String.Empty
     End Function

@@ -46,7 +46,7 @@ Partial Public Class frmMain
                 theShapeNode.Tag = theEntity
                 theEntity.Tag = theNode
             ElseIf TypeOf theNode Is ContainerNode Then
-                DirectCast(theNode, MindFusion.Diagramming.ContainerNode).Foldable = True
+                DirectCast(theNode, MindFusion.Diagramming.ContainerNode).Foldable = False
                 Dim theEntity As ALNETO.ProcessNetwork.Phase = model.getPhaseById(theNode.Tag.ToString)
                 theNode.Tag = theEntity
                 theEntity.Tag = theNode
@@ -101,8 +101,7 @@ Partial Public Class frmMain
                 theShapeNode.Tag = theEntity
                 theEntity.Tag = theNode
             ElseIf TypeOf theNode Is ContainerNode Then
-                ' Containers are loaded unfoldable, while the restore after a save sets them
-                ' foldable.
+                ' Containers are loaded unfoldable, as the restore after a save leaves them.
                 DirectCast(theNode, MindFusion.Diagramming.ContainerNode).Foldable = False
                 Dim theEntity As ALNETO.ProcessNetwork.Phase = model.getPhaseById(theNode.Tag.ToString)
                 theNode.Tag = theEntity
@@ -123,7 +122,7 @@ Partial Public Class frmMain
 
     Private Sub ResetEnvironment()
 
-        If searchForm IsNot Nothing AndAlso searchForm.Visible Then searchForm.Hide()
+        If searchForm IsNot Nothing Then searchForm.Close()
         searchForm = New frmSearch
         searchForm.theDiagram = Diagram
         searchForm.theView = DiagramView

@@ -66,8 +66,8 @@ Public Class uctPhaseActorSpecificationNew
     Private Sub cmbInvestActors_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbInvestActors.DropDown
 
         ' The list is rebuilt on each opening so newly added actors appear; the selection is
-        ' restored by position, not by actor.
-        Dim idx As Integer = cmbInvestActors.SelectedIndex
+        ' restored by actor, at its place in the current list.
+        Dim idx As Integer = theModel.Actors.IndexOf(CType(cmbInvestActors.SelectedItem, Actor))
         cmbInvestActors.DataSource = theModel.Actors()
         cmbInvestActors.DisplayMember = "Name"
         cmbInvestActors.SelectedIndex = idx
@@ -79,26 +79,24 @@ Public Class uctPhaseActorSpecificationNew
     ''' </summary>
     Private Sub cmbInvestActors_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbInvestActors.SelectionChangeCommitted
 
-        Dim oldOwnership As Ownership = Nothing
-        Dim owningActor As Actor = Nothing
+        Dim oldOwnerships As New List(Of Ownership)
 
-        ' Find old ownership for this phase and remove it
+        ' Find old ownerships for this phase and remove them
         For Each actr As Actor In theModel.Actors
             For Each ownrshp As Ownership In actr.ownerships()
                 If ownrshp.Ownership_Type = "Investment" Then
                     If ownrshp.Phase Is thePhase Then
-                        oldOwnership = ownrshp
-                        owningActor = actr
+                        oldOwnerships.Add(ownrshp)
                     End If
                 End If
             Next
         Next
 
         ' Removal waits until after the loop so no actor's ownership list changes while it is
-        ' being enumerated; only the last match is removed.
-        If Not oldOwnership Is Nothing AndAlso Not owningActor Is Nothing Then
-            owningActor.RemoveOwnership(oldOwnership)
-        End If
+        ' being enumerated; every share of the phase is removed.
+        For Each oldOwnership As Ownership In oldOwnerships
+            oldOwnership.Actor.RemoveOwnership(oldOwnership)
+        Next
 
         Dim newActor As Actor = CType(cmbInvestActors.SelectedItem, Actor)
         ' 100.0 gives the new actor the full share.
@@ -110,7 +108,7 @@ Public Class uctPhaseActorSpecificationNew
 
     Private Sub cmbOpAndMaintActors_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbOpAndMaintActors.DropDown
 
-        Dim idx As Integer = cmbOpAndMaintActors.SelectedIndex
+        Dim idx As Integer = theModel.Actors.IndexOf(CType(cmbOpAndMaintActors.SelectedItem, Actor))
         cmbOpAndMaintActors.DataSource = theModel.Actors()
         cmbOpAndMaintActors.DisplayMember = "Name"
         cmbOpAndMaintActors.SelectedIndex = idx
@@ -120,24 +118,22 @@ Public Class uctPhaseActorSpecificationNew
 
     Private Sub cmbOpAndMaintActors_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbOpAndMaintActors.SelectionChangeCommitted
 
-        Dim oldOwnership As Ownership = Nothing
-        Dim owningActor As Actor = Nothing
+        Dim oldOwnerships As New List(Of Ownership)
 
-        ' Find old ownership for this phase and remove it
+        ' Find old ownerships for this phase and remove them
         For Each actr As Actor In theModel.Actors
             For Each ownrshp As Ownership In actr.ownerships()
                 If ownrshp.Ownership_Type = "O&M" Then
                     If ownrshp.Phase Is thePhase Then
-                        oldOwnership = ownrshp
-                        owningActor = actr
+                        oldOwnerships.Add(ownrshp)
                     End If
                 End If
             Next
         Next
 
-        If Not oldOwnership Is Nothing AndAlso Not owningActor Is Nothing Then
-            owningActor.RemoveOwnership(oldOwnership)
-        End If
+        For Each oldOwnership As Ownership In oldOwnerships
+            oldOwnership.Actor.RemoveOwnership(oldOwnership)
+        Next
 
         Dim newActor As Actor = CType(cmbOpAndMaintActors.SelectedItem, Actor)
         Dim newOwnership As Ownership = newActor.CreateOwnership(thePhase, OwnershipTypeEnum.OpAndMaint, 100.0)

@@ -366,6 +366,7 @@ Public Class uctSystemSummary
                                                         If Not item.IndirectFlowEvatDef Is Nothing AndAlso Not item.DirectFlowEvatDef Is Nothing Then
                                                             existingCommonFlowLink = (newActWat.IndirectFlowEvatDef.Flow.Link.ID = item.IndirectFlowEvatDef.Flow.Link.ID)
                                                             existingCommonActorOwnership = (newActWat.DirectFlowEvatDef.Flow.Link.ID = item.DirectFlowEvatDef.Flow.Link.ID)
+                                                            partialFound = partialFound OrElse existingCommonFlowLink OrElse existingCommonActorOwnership
                                                             If existingCommonFlowLink AndAlso existingCommonActorOwnership Then
                                                                 partialFound = True
                                                                 Exit For
@@ -376,16 +377,16 @@ Public Class uctSystemSummary
                                                                 newActWat.AddPartial(item)
                                                                 item.AddPartial(newActWat)
                                                             ElseIf existingCommonActorOwnership AndAlso Not existingCommonFlowLink Then
-                                                                item.AddActorPhase(otherOwn.Phase.Name, "Source")
+                                                                item.AddActorPhase(otherOwn.Phase.Name, "Target")
                                                                 item.AddCombinedFlowEvatDef(item.IndirectFlowEvatDef)
                                                                 item.AddCombinedFlowEvatDef(newActWat.IndirectFlowEvatDef)
                                                             End If
                                                         End If
                                                     Next
                                                     ' Both flags are overwritten for every item
-                                                    ' compared, so here they reflect only the last item
-                                                    ' in the list; partialFound alone records a full
-                                                    ' match found anywhere.
+                                                    ' compared; partialFound records a link shared
+                                                    ' with any item, so only an entry that shares no
+                                                    ' link with any earlier one is added.
                                                     If Not existingCommonFlowLink AndAlso Not existingCommonActorOwnership AndAlso Not partialFound Then
                                                         result.Add(newActWat)
                                                     End If
@@ -460,6 +461,7 @@ Public Class uctSystemSummary
                                                         If Not item.IndirectFlowEvatDef Is Nothing AndAlso Not item.DirectFlowEvatDef Is Nothing Then
                                                             existingCommonFlowLink = (newActWat.IndirectFlowEvatDef.Flow.Link.ID = item.IndirectFlowEvatDef.Flow.Link.ID)
                                                             existingCommonActorOwnership = (newActWat.DirectFlowEvatDef.Flow.Link.ID = item.DirectFlowEvatDef.Flow.Link.ID)
+                                                            partialFound = partialFound OrElse existingCommonFlowLink OrElse existingCommonActorOwnership
                                                             If existingCommonFlowLink AndAlso existingCommonActorOwnership Then
                                                                 partialFound = True
                                                                 Exit For

@@ -87,7 +87,8 @@ Public Class ActorTests
 
             ClickStage(form, "A")
             Dim revenue As Row = Rows(Of Row)(services.grdViewRevenues).Single
-            Assert.Equal("Farmer (Stage Irrigated Farm)", revenue.TargetActor)
+            ' The canal's two outflows to the farmer's stages make one revenue row naming both.
+            Assert.Equal("Farmer (Stage Irrigated Farm, Stage Greenhouse)", revenue.TargetActor)
             Assert.Equal("Fixed Volumetric", revenue.PriceType)
             ' 100 fixed + 1,000 m3 at 0.05
             Assert.Equal(150, revenue.Cost)

@@ -44,6 +44,17 @@ Public Class ModelFileTests
     End Sub
 
     <Fact>
+    Public Sub DroppingAFileOnAChangedModelAsksFirst()
+        Using form As frmMain = ShowMainForm()
+            DropFiles(form, ExampleFile)
+            form.StripButtonNewActor.PerformClick()
+
+            Assert.Equal({"EVAT"}, AnswerDialogs(DialogResult.Cancel, Sub() DropFiles(form, ExampleFile)))
+            Assert.Equal("Actor 3", form.model.Actors(2).Name)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SavedChangesComeBackOnTheNextOpen()
         Dim fileName As String = CopyOfExample()
         Dim evat As String

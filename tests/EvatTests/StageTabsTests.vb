@@ -131,9 +131,14 @@ Public Class StageTabsTests
     Public Sub ChoosingAnOwnerReplacesThePreviousOne()
         Using form As frmMain = ShowMainForm()
             DropFiles(form, CopyOfExample())
+            Dim farmOAndM As TreeNode = form.trvPhases.Nodes(1).Nodes("OANDM").Nodes(0)
+            form.trvPhases.SelectedNode = farmOAndM
             ClickStage(form, "C")
             Dim spec As uctPhaseActorSpecificationNew = form.uctPhaseActorSpecificationNew
             Dim waterCompany As Actor = form.model.GetActorById("waterco")
+            ' The greenhouse's O&M is shared with a third actor: the pick replaces every share.
+            form.StripButtonNewActor.PerformClick()
+            form.model.Actors(2).CreateOwnership(form.model.GetPhaseById("C"), OwnershipTypeEnum.OpAndMaint, 50)
 
             spec.cmbOpAndMaintActors.SelectedItem = waterCompany
             GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(spec.cmbOpAndMaintActors, {EventArgs.Empty})
@@ -142,7 +147,45 @@ Public Class StageTabsTests
             Assert.Equal(2, form.model.GetActorById("farmer").ownerships.Count)
             Assert.Equal({"Water Company"}, form.trvPhases.Nodes(2).Nodes("OANDM").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
             Assert.Contains("Greenhouse , O&M", form.trvActors.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+            ' The refilled stages tree keeps the ownership that was selected on it.
+            Assert.Same(farmOAndM.Tag, form.trvPhases.SelectedNode?.Tag)
             Assert.Equal({"EVAT"}, AnswerDialogs(DialogResult.No, Sub() form.Close()))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OwnerListsKeepTheOwnerWhenAnActorBeforeItIsDeleted()
+        Using form As frmMain = ShowMainForm()
+            DropFiles(form, CopyOfExample())
+            ClickStage(form, "B")
+            Dim spec As uctPhaseActorSpecificationNew = form.uctPhaseActorSpecificationNew
+            Dim farmer As Actor = form.model.GetActorById("farmer")
+
+            form.trvActors.SelectedNode = form.trvActors.Nodes(0)
+            Raise(form.trvActors, "OnKeyDown", New KeyEventArgs(Keys.Delete))
+            Raise(spec.cmbInvestActors, "OnDropDown", EventArgs.Empty)
+            Raise(spec.cmbOpAndMaintActors, "OnDropDown", EventArgs.Empty)
+
+            Assert.Same(farmer, spec.cmbInvestActors.SelectedItem)
+            Assert.Same(farmer, spec.cmbOpAndMaintActors.SelectedItem)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AShapeLyingInAStageSelectsThatStage()
+        Using form As frmMain = ShowMainForm()
+            DropFiles(form, ExampleFile)
+            ' A shape inside the farm's container that is not one of its children.
+            Dim loose As New MindFusion.Diagramming.ShapeNode With {.Bounds = New RectangleF(130, 30, 10, 5)}
+            form.Diagram.Nodes.Add(loose)
+            form.Diagram.RaiseClicked(loose, loose.GetCenter, MindFusion.Diagramming.MouseButton.Left)
+            Assert.Equal(Money(12294.55), form.uctFinancialCost.lblTotalAnnualFinancialCostValue.Text)
+
+            form.ToolstripButtonActorView.PerformClick()
+            loose = New MindFusion.Diagramming.ShapeNode With {.Bounds = New RectangleF(130, 30, 10, 5)}
+            form.DiagramActors.Nodes.Add(loose)
+            form.DiagramActors.RaiseClicked(loose, loose.GetCenter, MindFusion.Diagramming.MouseButton.Left)
+            Assert.Equal(2, Rows(Of ReportHelper.ExpendituresAndRevenues_GridDataItem)(form.uctWaterServices.grdViewExpenditures).Count)
         End Using
     End Sub
 

@@ -57,8 +57,49 @@ Public Class SummaryAndReportTests
             Assert.Contains("<b>Actor:</b>Water Company", html)
             Assert.Contains("<th colspan='8'>Revenues</th>", html)
             Assert.Contains("<th colspan='8'>Expenditures</th>", html)
-            Assert.Contains(">Farmer (Stage Irrigated Farm)</td>", html)
+            Assert.Contains(">Farmer (Stage Irrigated Farm, Stage Greenhouse)</td>", html)
             Assert.Contains(">150.00</td>", html)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReportShowsTheSuppliersBlockRatesOnSharedSupplyRows()
+        Using form As frmMain = ShowMainForm()
+            DropFiles(form, ExampleFile)
+            Dim supply As FlowEvatDefinition = form.model.GetPhaseCostDefinitionByPhase(form.model.GetPhaseById("A")).FlowBenefits(0)
+            supply.PricingType = PricingTypeEnum.QuantityBasedPricing
+            supply.RangeValues.Clear()
+            supply.RangeValues.Add(New PriceRange(0, 500, 0.04))
+            supply.RangeValues.Add(New PriceRange(500, 0, 0.06))
+
+            form.tabSpecification.SelectedTab = form.TabPageReportModelDefinition
+            Raise(form.tabSpecification, "OnClick", EventArgs.Empty)
+
+            ' The water company's revenue and the farmer's two rows fed by the canal.
+            Dim html As String = File.ReadAllText(Path.Combine(Path.GetTempPath, "Irrigation.html"))
+            Assert.Equal(3, CountOf(html, "[500 , &infin;] " & 0.06.ToString("#,0.00")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub WaterFromJunctionsSharedByTwoStagesIsPaidOnce()
+        Dim fileName As String = CopyOfExample()
+        ' A pond outside every stage, also filled by the water company, feeds the farm and the
+        ' greenhouse as the canal does.
+        Dim pondLinks As String = String.Concat(
+            {"lSupplyPond treatment pond 300", "lPondFarm pond farm 200", "lPondGreenhouse pond greenhouse 100"}.Select(
+                Function(l) String.Format("<Entity Type=""Link"" Id=""{0}"" Name="""" Description="""" Source=""{1}"" Target=""{2}""><Flow Resource=""water"" Quantity=""{3}"" Name="""" Formula="""" Manual=""True"" /></Entity>", l.Split(" "c))))
+        Dim text As String = File.ReadAllText(fileName).
+            Replace("<Entity Type=""Link"" Id=""lRiver""", "<Entity Type=""Junction"" Id=""pond"" Name=""Pond"" Description="""" />" & pondLinks & "<Entity Type=""Link"" Id=""lRiver""").
+            Replace("<Link Origin=""3""", "<Shape Bounds=""98 60 16 10"" Text=""Pond"" Shape=""Decision"" Tag=""pond"" /><Link Origin=""4"" Destination=""13"" Tag=""lSupplyPond"" /><Link Origin=""13"" Destination=""5"" Tag=""lPondFarm"" /><Link Origin=""13"" Destination=""6"" Tag=""lPondGreenhouse"" /><Link Origin=""3""")
+        File.WriteAllText(fileName, text)
+
+        Using form As frmMain = ShowMainForm()
+            DropFiles(form, fileName)
+            form.ToolstripButtonActorView.PerformClick()
+            Dim actors As List(Of String) = ExportingHelpers.TableLines(form.uctSystemSummary.grdViewSummaryActors)
+            Assert.Equal({Line("Water Company", 14190.49, 10600, 0, 150, -24640.49),
+                          Line("Farmer", 6164.55, 8150, 42000, -150, 27535.45)}, actors.Skip(1))
         End Using
     End Sub
 
