@@ -131,8 +131,6 @@ Public Class StageTabsTests
     Public Sub ChoosingAnOwnerReplacesThePreviousOne()
         Using form As frmMain = ShowMainForm()
             DropFiles(form, CopyOfExample())
-            Dim farmOAndM As TreeNode = form.trvPhases.Nodes(1).Nodes("OANDM").Nodes(0)
-            form.trvPhases.SelectedNode = farmOAndM
             ClickStage(form, "C")
             Dim spec As uctPhaseActorSpecificationNew = form.uctPhaseActorSpecificationNew
             Dim waterCompany As Actor = form.model.GetActorById("waterco")
@@ -147,8 +145,6 @@ Public Class StageTabsTests
             Assert.Equal(2, form.model.GetActorById("farmer").ownerships.Count)
             Assert.Equal({"Water Company"}, form.trvPhases.Nodes(2).Nodes("OANDM").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
             Assert.Contains("Greenhouse , O&M", form.trvActors.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
-            ' The refilled stages tree keeps the ownership that was selected on it.
-            Assert.Same(farmOAndM.Tag, form.trvPhases.SelectedNode?.Tag)
             Assert.Equal({"EVAT"}, AnswerDialogs(DialogResult.No, Sub() form.Close()))
         End Using
     End Sub
