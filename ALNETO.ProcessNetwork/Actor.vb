@@ -84,8 +84,7 @@ Public Class Actor
     ''' <returns><c>true</c> if the ownership was removed</returns>
     Public Function RemoveOwnership(ownership As Ownership) As Boolean
         ' Returns false if the ownership is not in the list.
-        Dim b As Boolean = Me._ownerships.Remove(ownership)
-        Return b
+        Return Me._ownerships.Remove(ownership)
     End Function
 
     ''' <summary>

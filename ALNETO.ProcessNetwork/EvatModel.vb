@@ -94,8 +94,7 @@ Public Class EvatModel
     ''' <returns>boolean whether the removing method is successs or not</returns>
     ''' <remarks></remarks>
     Public Function RemoveResourceEvatDefinition(ByVal ResourceEvatDef As ResourceEvatDefinition) As Boolean
-        Dim removeWasSuccessful As Boolean = _resourceEvatDefinitions.Remove(ResourceEvatDef)
-        Return removeWasSuccessful
+        Return _resourceEvatDefinitions.Remove(ResourceEvatDef)
     End Function
     ''' <summary>
     ''' ''' Clear all resource types in evat model
@@ -196,8 +195,7 @@ Public Class EvatModel
         Return Nothing
     End Function
     Public Function RemovePhaseCostDefinition(ByVal phaseCostDef As PhaseEvatDefinition) As Boolean
-        Dim removeWasSuccessful As Boolean = _phaseCostsAndBenefits.Remove(phaseCostDef)
-        Return removeWasSuccessful
+        Return _phaseCostsAndBenefits.Remove(phaseCostDef)
     End Function
     Public Sub ClearPhaseCostDefinitions()
         While _phaseCostsAndBenefits.Count > 0
@@ -284,7 +282,7 @@ Public Class EvatModel
                             ' mark on every machine and "," is accepted only as a thousands
                             ' separator. A missing attribute throws.
                             perc = Double.Parse(xnode2.Attributes.ItemOf("Percentage").Value, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.InvariantCulture)
-                            Dim own As Ownership = actor.CreateOwnership(pha, typ, perc)
+                            actor.CreateOwnership(pha, typ, perc)
                         End If
                     End If
                 Next
@@ -417,7 +415,7 @@ Public Class EvatModel
                             fld = Nothing
                             res = GetResourceById(xnode2.Attributes.ItemOf("Resource").Value)
 
-                            link = GetLikById(xnode2.Attributes.ItemOf("FlowDefLink").Value)
+                            link = GetLinkById(xnode2.Attributes.ItemOf("FlowDefLink").Value)
 
                             ' The flow stays Nothing when the link id matches none of the model's
                             ' links. In that case the entry is dropped at the check below.
@@ -474,7 +472,7 @@ Public Class EvatModel
                             fld = Nothing
                             res = GetResourceById(xnode2.Attributes.ItemOf("Resource").Value)
 
-                            link = GetLikById(xnode2.Attributes.ItemOf("FlowDefLink").Value)
+                            link = GetLinkById(xnode2.Attributes.ItemOf("FlowDefLink").Value)
 
                             For Each mlink As Link In Links()
                                 If mlink Is link Then

@@ -37,7 +37,7 @@ Public Class Model
         Return FindById(_nodes, id)
     End Function
 
-    Public Function GetLikById(id As String) As Link
+    Public Function GetLinkById(id As String) As Link
         Return FindById(_links, id)
     End Function
 

@@ -86,7 +86,7 @@ Public Class PhaseEvatDefinition
     ''' <value></value>
     ''' <returns>A numeric value.</returns>
     ''' <remarks></remarks>
-    Public ReadOnly Property AnnuaIncome() As Double
+    Public ReadOnly Property AnnualIncome() As Double
         Get
             Dim income As Double = 0
             ' This reads the benefit flows of whatever definition the model returns for this
@@ -418,8 +418,7 @@ Public Class PhaseEvatDefinition
     Public Function DeleteInvCost(ByVal invCost As InvestmentCost) As Boolean
         ' Removes the first list entry equal to invCost. InvestmentCost does not override Equals,
         ' so this is the same instance that AddInvCost returned.
-        Dim result As Boolean = _invCosts.Remove(invCost)
-        Return result
+        Return _invCosts.Remove(invCost)
     End Function
 
     ''' <summary>

@@ -102,7 +102,7 @@ Public Class PhaseProps
         Set(ByVal value As Single)
             ' Negative offsets are clamped to 0.
             If value < 0 Then value = 0
-            _containerNode.ShadowOffsetX = CSng(value)
+            _containerNode.ShadowOffsetX = value
             OnPropertyChanged(_phase, _containerNode, "ShadowOffsetX")
         End Set
     End Property

@@ -925,15 +925,13 @@ Public Class ReportHelper
 
         Public ReadOnly Property ResourceName() As String
             Get
-                Dim flowResource As Resource = _directFlowEvatDef.Flow.Resource
-                Return flowResource.Name
+                Return _directFlowEvatDef.Flow.Resource.Name
             End Get
         End Property
 
         Public ReadOnly Property Unit() As String
             Get
-                Dim flowResource As Resource = _directFlowEvatDef.Flow.Resource
-                Return flowResource.Unit
+                Return _directFlowEvatDef.Flow.Resource.Unit
             End Get
         End Property
 
@@ -1570,9 +1568,8 @@ Public Class ReportHelper
                                         For Each otherOwnership As Ownership In otherActor.ownerships
                                             If otherOwnership.Ownership_Type = "O&M" AndAlso otherOwnership.Phase Is inFlow.Link.ActualSource.Phase Then
                                                 Dim otherPhaseEvatDef As PhaseEvatDefinition = theModel.GetPhaseCostDefinitionByPhase(otherOwnership.Phase)
-                                                Dim IndirectFlowEvatDef As New ExpendituresAndRevenues_GridDataItem(gridFlowDef, otherPhaseEvatDef.GetBenefitOfFlow(inFlow), theActor, theModel, False)
+                                                Dim newRow As New ExpendituresAndRevenues_GridDataItem(gridFlowDef, otherPhaseEvatDef.GetBenefitOfFlow(inFlow), theActor, theModel, False)
 
-                                                Dim partialRow As ExpendituresAndRevenues_GridDataItem = Nothing
                                                 Dim phasesAreDifferent As Boolean = False
                                                 Dim partialInFlow As Boolean = False
                                                 Dim partialOutFlow As Boolean = False
@@ -1583,10 +1580,10 @@ Public Class ReportHelper
                                                 ' the new row is added below.
                                                 For Each row As ExpendituresAndRevenues_GridDataItem In gridExpenditureData
 
-                                                    If Not IndirectFlowEvatDef.IndirectFlowEvatDef Is Nothing AndAlso
-                                                                Not IndirectFlowEvatDef.DirectFlowEvatDef Is Nothing Then
-                                                        partialInFlow = (IndirectFlowEvatDef.IndirectFlowEvatDef.Flow.Link.Id = row.IndirectFlowEvatDef.Flow.Link.Id)
-                                                        partialOutFlow = (IndirectFlowEvatDef.DirectFlowEvatDef.Flow.Link.Id = row.DirectFlowEvatDef.Flow.Link.Id)
+                                                    If Not newRow.IndirectFlowEvatDef Is Nothing AndAlso
+                                                                Not newRow.DirectFlowEvatDef Is Nothing Then
+                                                        partialInFlow = (newRow.IndirectFlowEvatDef.Flow.Link.Id = row.IndirectFlowEvatDef.Flow.Link.Id)
+                                                        partialOutFlow = (newRow.DirectFlowEvatDef.Flow.Link.Id = row.DirectFlowEvatDef.Flow.Link.Id)
                                                         ' Both links match an existing row, so that row
                                                         ' already covers this pair of flows. The new item is
                                                         ' not compared with it any further.
@@ -1601,10 +1598,10 @@ Public Class ReportHelper
                                                         ' the rates read the indirect one.
                                                         If partialInFlow AndAlso Not partialOutFlow Then
                                                             'Source Junctions have Actor Phase
-                                                            IndirectFlowEvatDef.IsPartial = partialInFlow
+                                                            newRow.IsPartial = partialInFlow
                                                             row.IsPartial = partialInFlow
-                                                            IndirectFlowEvatDef.AddPartial(row)
-                                                            row.AddPartial(IndirectFlowEvatDef)
+                                                            newRow.AddPartial(row)
+                                                            row.AddPartial(newRow)
                                                         End If
                                                         ' Same outgoing link, but a different incoming one,
                                                         ' so one expenditure is fed from several stages. No
@@ -1615,7 +1612,7 @@ Public Class ReportHelper
                                                             'Target Junctions have Actor Phase
                                                             row.AddActorPhase(otherOwnership.Phase.Name, "Source")
                                                             row.AddCombinedFlowEvatDef(row.IndirectFlowEvatDef)
-                                                            row.AddCombinedFlowEvatDef(IndirectFlowEvatDef.IndirectFlowEvatDef)
+                                                            row.AddCombinedFlowEvatDef(newRow.IndirectFlowEvatDef)
                                                         End If
                                                     End If
                                                 Next
@@ -1623,11 +1620,11 @@ Public Class ReportHelper
                                                 ' The item is added unless a row shares its outgoing
                                                 ' link, which merges it into that row instead.
                                                 If (partialInFlow AndAlso Not merged) Then
-                                                    gridExpenditureData.Add(IndirectFlowEvatDef)
+                                                    gridExpenditureData.Add(newRow)
                                                 End If
 
                                                 If ((Not partialInFlow) AndAlso (Not merged) AndAlso Not phasesAreDifferent) Then
-                                                    gridExpenditureData.Add(IndirectFlowEvatDef)
+                                                    gridExpenditureData.Add(newRow)
                                                 End If
 
                                             End If
@@ -1682,36 +1679,35 @@ Public Class ReportHelper
                                         For Each otherOwnership As Ownership In otherActor.ownerships
                                             If otherOwnership.Ownership_Type = "O&M" AndAlso otherOwnership.Phase Is outFlow.Link.ActualTarget.Phase Then
                                                 Dim otherPhaseEvatDef As PhaseEvatDefinition = theModel.GetPhaseCostDefinitionByPhase(otherOwnership.Phase)
-                                                Dim IndirectFlowEvatDef As New ExpendituresAndRevenues_GridDataItem(gridFlowDef, otherPhaseEvatDef.GetCostOfFlow(outFlow), theActor, theModel, False)
+                                                Dim newRow As New ExpendituresAndRevenues_GridDataItem(gridFlowDef, otherPhaseEvatDef.GetCostOfFlow(outFlow), theActor, theModel, False)
 
-                                                Dim partialRow As ExpendituresAndRevenues_GridDataItem = Nothing
                                                 Dim phasesAreDifferent As Boolean = False
                                                 Dim partialOutFlow As Boolean = False
                                                 Dim partialInFlow As Boolean = False
                                                 Dim merged As Boolean = False
                                                 For Each row As ExpendituresAndRevenues_GridDataItem In gridRevenueData
-                                                    If Not IndirectFlowEvatDef.IndirectFlowEvatDef Is Nothing AndAlso
-                                                                Not IndirectFlowEvatDef.DirectFlowEvatDef Is Nothing Then
+                                                    If Not newRow.IndirectFlowEvatDef Is Nothing AndAlso
+                                                                Not newRow.DirectFlowEvatDef Is Nothing Then
                                                         ' Same matching as for expenditures, with the roles
                                                         ' swapped. Here the indirect definition is the
                                                         ' counterpart's cost on an outgoing link, so a
                                                         ' shared outgoing link makes both rows partial and a
                                                         ' shared incoming link merges them.
-                                                        partialOutFlow = (IndirectFlowEvatDef.IndirectFlowEvatDef.Flow.Link.Id = row.IndirectFlowEvatDef.Flow.Link.Id)
-                                                        partialInFlow = (IndirectFlowEvatDef.DirectFlowEvatDef.Flow.Link.Id = row.DirectFlowEvatDef.Flow.Link.Id)
+                                                        partialOutFlow = (newRow.IndirectFlowEvatDef.Flow.Link.Id = row.IndirectFlowEvatDef.Flow.Link.Id)
+                                                        partialInFlow = (newRow.DirectFlowEvatDef.Flow.Link.Id = row.DirectFlowEvatDef.Flow.Link.Id)
                                                         phasesAreDifferent = partialOutFlow AndAlso partialInFlow
                                                         merged = merged OrElse partialInFlow
                                                         If phasesAreDifferent Then Continue For
                                                         If partialOutFlow AndAlso Not partialInFlow Then
-                                                            IndirectFlowEvatDef.IsPartial = partialOutFlow
+                                                            newRow.IsPartial = partialOutFlow
                                                             row.IsPartial = partialOutFlow
-                                                            IndirectFlowEvatDef.AddPartial(row)
-                                                            row.AddPartial(IndirectFlowEvatDef)
+                                                            newRow.AddPartial(row)
+                                                            row.AddPartial(newRow)
                                                         End If
                                                         If partialInFlow AndAlso Not partialOutFlow Then
                                                             row.AddActorPhase(otherOwnership.Phase.Name, "Target")
                                                             row.AddCombinedFlowEvatDef(row.IndirectFlowEvatDef)
-                                                            row.AddCombinedFlowEvatDef(IndirectFlowEvatDef.IndirectFlowEvatDef)
+                                                            row.AddCombinedFlowEvatDef(newRow.IndirectFlowEvatDef)
                                                         End If
                                                     End If
                                                 Next
@@ -1720,11 +1716,11 @@ Public Class ReportHelper
                                                 ' incoming link alone merges the item into the
                                                 ' existing row instead of adding it.
                                                 If partialOutFlow AndAlso Not merged Then
-                                                    gridRevenueData.Add(IndirectFlowEvatDef)
+                                                    gridRevenueData.Add(newRow)
                                                 End If
 
                                                 If Not partialOutFlow AndAlso Not merged AndAlso Not phasesAreDifferent Then
-                                                    gridRevenueData.Add(IndirectFlowEvatDef)
+                                                    gridRevenueData.Add(newRow)
                                                 End If
 
                                             End If

@@ -41,9 +41,8 @@ Partial Public Class frmMain
             ' entity again, and the entity's Tag gets the diagram item. Nodes that are neither
             ' ShapeNode nor ContainerNode keep the Id string as their Tag.
             If TypeOf theNode Is ShapeNode Then
-                Dim theShapeNode As DiagramNode = theNode
                 Dim theEntity As ALNETO.ProcessNetwork.Node = model.getNodeById(theNode.Tag.ToString)
-                theShapeNode.Tag = theEntity
+                theNode.Tag = theEntity
                 theEntity.Tag = theNode
             ElseIf TypeOf theNode Is ContainerNode Then
                 DirectCast(theNode, MindFusion.Diagramming.ContainerNode).Foldable = False
@@ -53,7 +52,7 @@ Partial Public Class frmMain
             End If
         Next
         For Each theLink As DiagramLink In Diagram.Links
-            Dim theEntity As ALNETO.ProcessNetwork.Link = model.GetLikById(theLink.Tag.ToString)
+            Dim theEntity As ALNETO.ProcessNetwork.Link = model.GetLinkById(theLink.Tag.ToString)
             theLink.Tag = theEntity
             theEntity.Tag = theLink
         Next
@@ -96,9 +95,8 @@ Partial Public Class frmMain
         ' entity with that Id, and the entity's Tag points back at the diagram item.
         For Each theNode As DiagramNode In Diagram.Nodes
             If TypeOf theNode Is ShapeNode Then
-                Dim theShapeNode As DiagramNode = theNode
                 Dim theEntity As ALNETO.ProcessNetwork.Node = model.getNodeById(theNode.Tag.ToString)
-                theShapeNode.Tag = theEntity
+                theNode.Tag = theEntity
                 theEntity.Tag = theNode
             ElseIf TypeOf theNode Is ContainerNode Then
                 ' Containers are loaded unfoldable, as the restore after a save leaves them.
@@ -109,7 +107,7 @@ Partial Public Class frmMain
             End If
         Next
         For Each theLink As DiagramLink In Diagram.Links
-            Dim theEntity As ALNETO.ProcessNetwork.Link = model.GetLikById(theLink.Tag.ToString)
+            Dim theEntity As ALNETO.ProcessNetwork.Link = model.GetLinkById(theLink.Tag.ToString)
             theLink.Tag = theEntity
             theEntity.Tag = theLink
         Next

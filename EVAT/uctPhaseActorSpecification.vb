@@ -49,7 +49,7 @@ Public Class uctPhaseActorSpecification
     Public Event ModelModified()
 
 
-    Private Sub uctPhaseSpecifications_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub uctPhaseActorSpecification_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 
@@ -58,7 +58,6 @@ Public Class uctPhaseActorSpecification
         If cboOAndMActorName.SelectedItem Is Nothing Then Exit Sub
 
         Dim actor As Actor = DirectCast(cboOAndMActorName.SelectedItem, Actor)
-        Dim newOwnership As Ownership
         Dim ownershipType As OwnershipTypeEnum = OwnershipTypeEnum.OpAndMaint
         Dim possibleOwnership As Ownership
 
@@ -75,7 +74,7 @@ Public Class uctPhaseActorSpecification
         Next
 
         ' A new ownership starts at 100 percent, and Populate rebuilds both grids so it shows up.
-        newOwnership = actor.CreateOwnership(thePhase, ownershipType, 100)
+        actor.CreateOwnership(thePhase, ownershipType, 100)
         Populate(theModel, thePhase)
         cboOAndMActorName.SelectedIndex = -1
         RaiseEvent ModelModified()
@@ -86,7 +85,6 @@ Public Class uctPhaseActorSpecification
         If cboInvestActorName.SelectedItem Is Nothing Then Exit Sub
 
         Dim actor As Actor = DirectCast(cboInvestActorName.SelectedItem, Actor)
-        Dim newOwnership As Ownership
         Dim ownershipType As OwnershipTypeEnum = OwnershipTypeEnum.Investment
         Dim possibleOwnership As Ownership
 
@@ -102,7 +100,7 @@ Public Class uctPhaseActorSpecification
             End If
         Next
 
-        newOwnership = actor.CreateOwnership(thePhase, ownershipType, 100)
+        actor.CreateOwnership(thePhase, ownershipType, 100)
         Populate(theModel, thePhase)
         cboInvestActorName.SelectedIndex = -1
         RaiseEvent ModelModified()

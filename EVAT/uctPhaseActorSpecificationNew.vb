@@ -100,7 +100,7 @@ Public Class uctPhaseActorSpecificationNew
 
         Dim newActor As Actor = CType(cmbInvestActors.SelectedItem, Actor)
         ' 100.0 gives the new actor the full share.
-        Dim newOwnership As Ownership = newActor.CreateOwnership(thePhase, OwnershipTypeEnum.Investment, 100.0)
+        newActor.CreateOwnership(thePhase, OwnershipTypeEnum.Investment, 100.0)
 
         RaiseEvent ModelModified()
 
@@ -136,7 +136,7 @@ Public Class uctPhaseActorSpecificationNew
         Next
 
         Dim newActor As Actor = CType(cmbOpAndMaintActors.SelectedItem, Actor)
-        Dim newOwnership As Ownership = newActor.CreateOwnership(thePhase, OwnershipTypeEnum.OpAndMaint, 100.0)
+        newActor.CreateOwnership(thePhase, OwnershipTypeEnum.OpAndMaint, 100.0)
 
         RaiseEvent ModelModified()
 

@@ -88,8 +88,7 @@ Public Class uctPhaseFinancialCost
         Dim flags As System.Reflection.BindingFlags = System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.Instance
         Dim t As System.Type = gridview.GetType
         Dim fViewInfo As DevExpress.XtraGrid.Views.Grid.ViewInfo.GridViewInfo = gridview.GetViewInfo
-        Dim field As System.Reflection.FieldInfo = t.GetField("fViewInfo", flags)
-        field = t.GetField("scrollInfo", flags)
+        Dim field As System.Reflection.FieldInfo = t.GetField("scrollInfo", flags)
         Dim scrollInfo As DevExpress.XtraGrid.Scrolling.ScrollInfo = field.GetValue(gridview)
 
         Dim bounds = fViewInfo.Bounds
@@ -130,7 +129,7 @@ Public Class uctPhaseFinancialCost
     ''' Runs on Validated, so the model is updated only when the box loses focus with valid text,
     ''' not on each keystroke.
     ''' </summary>
-    Private Sub txtOAndMFixedCost_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtOAndMFixedCost.Validated
+    Private Sub txtOAndMFixedCost_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtOAndMFixedCost.Validated
         If disableButtonEvents Then Exit Sub
 
         'Set OpAndMaint cost
@@ -192,16 +191,16 @@ Public Class uctPhaseFinancialCost
     End Sub
 
     Private Sub btnDelete_Click(sender As System.Object, e As System.EventArgs) Handles btnDelete.Click
-        Dim _EvatModel As PhaseEvatDefinition = theModel.GetPhaseCostDefinitionByPhase(thePhase)
+        Dim phaseCostDefinition As PhaseEvatDefinition = theModel.GetPhaseCostDefinitionByPhase(thePhase)
         ' The delete button sits in the column bound to the InvestmentCost item, so the focused
         ' value is the item on that row.
-        Dim _InvestmentCost As PhaseEvatDefinition.InvestmentCost = grdViewEnvCosts.FocusedValue 'Item to delete
+        Dim investmentCost As PhaseEvatDefinition.InvestmentCost = grdViewEnvCosts.FocusedValue 'Item to delete
 
         Dim Message As String = "Are you sure you want to delete the Investment Cost?"
 
         If MessageBox.Show(Message, "Delete Investment Cost", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
 
-            _EvatModel.DeleteInvCost(_InvestmentCost) 'Delete the investment
+            phaseCostDefinition.DeleteInvCost(investmentCost) 'Delete the investment
 
             RaiseEvent ModelModified()
 

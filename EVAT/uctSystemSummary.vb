@@ -239,17 +239,14 @@ Public Class uctSystemSummary
 
             Get
                 Dim result As Double = 0
-                Dim partialsList As New List(Of ActorWaterRevClass)
-                Dim combinedsList As New List(Of ActorWaterRevClass)
+                Dim purchases As List(Of ActorWaterRevClass) = CreateActorWaterBens(_actor)
+                Dim sales As List(Of ActorWaterRevClass) = CreateActorWaterExps(_actor)
 
-                partialsList = CreateActorWaterBens(_actor)
-                combinedsList = CreateActorWaterExps(_actor)
-
-                For Each actorWaterRev As ActorWaterRevClass In partialsList
+                For Each actorWaterRev As ActorWaterRevClass In purchases
                     result -= actorWaterRev.Cost
                 Next
 
-                For Each combinedRes As ActorWaterRevClass In combinedsList
+                For Each combinedRes As ActorWaterRevClass In sales
                     result += combinedRes.Cost
                 Next
 
@@ -340,9 +337,8 @@ Public Class uctSystemSummary
 
                             ' Only a phase-less junction is followed; a junction owned by a stage
                             ' is treated as that stage and is handled above.
-                            Dim isTargetStageJunction As Boolean = TypeOf flow.Link.ActualTarget Is Junction AndAlso CType(flow.Link.ActualTarget, Junction).Phase Is Nothing
-                            Dim isDirectTarget As Boolean = isTargetStageJunction
-                            If isDirectTarget Then
+                            Dim isHiddenJunction As Boolean = TypeOf flow.Link.ActualTarget Is Junction AndAlso CType(flow.Link.ActualTarget, Junction).Phase Is Nothing
+                            If isHiddenJunction Then
                                 Dim targetJunction As Junction = CType(flowBenDef.Flow.Link.ActualTarget, Junction)
                                 If targetJunction.ContainsOutFlowOfResource(flow.Resource) Then
                                     For Each indirectFlow As FlowDefinition In targetJunction.GetOutFlowsOfResource(flow.Resource)
@@ -442,9 +438,8 @@ Public Class uctSystemSummary
                                 Next
                             Next
 
-                            Dim isSourceStageJunction As Boolean = TypeOf flow.Link.ActualSource Is Junction AndAlso CType(flow.Link.ActualSource, Junction).Phase Is Nothing
-                            Dim isDirectSource As Boolean = isSourceStageJunction
-                            If isDirectSource Then
+                            Dim isHiddenJunction As Boolean = TypeOf flow.Link.ActualSource Is Junction AndAlso CType(flow.Link.ActualSource, Junction).Phase Is Nothing
+                            If isHiddenJunction Then
                                 Dim sourceJunction As Junction = CType(flowCostDef.Flow.Link.ActualSource, Junction)
                                 If sourceJunction.ContainsInFlowOfResource(flow.Resource) Then
                                     For Each indirectFlow As FlowDefinition In sourceJunction.GetInFlowsOfResource(flow.Resource)
@@ -812,7 +807,7 @@ Public Class uctSystemSummary
     Private theModel As EvatModel = Nothing
     Private viewMode As SummaryViewModeEnum = SummaryViewModeEnum.DefaultView
 
-    Private Sub uctPhaseIncome_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub uctSystemSummary_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 
@@ -882,7 +877,7 @@ Public Class uctSystemSummary
     Private Sub UpdateTVABox()
         Dim ImportsToWaterMarketTotal As Double = 0
         Dim RevenuesTotal As Double = 0
-        Dim MarketableWaterTotal As Double = 0
+        Dim CostsTotal As Double = 0
         Dim ToWaterMarketFlowFound As Boolean = False
         Dim investmentAnnualCost As Double = 0
         Dim op_and_maintCost As Double = 0
@@ -925,9 +920,7 @@ Public Class uctSystemSummary
                 End If
             Next
 
-            ' Whatever the variable name suggests, this sums every phase's annual investment and
-            ' O&M, not only water flows.
-            MarketableWaterTotal += (investmentAnnualCost + op_and_maintCost)
+            CostsTotal += (investmentAnnualCost + op_and_maintCost)
         Next
 
         For Each phaseEva As PhaseEvatDefinition In theModel.PhaseCostDefinitions()
@@ -957,14 +950,13 @@ Public Class uctSystemSummary
         If ImportsToWaterMarketTotal = 0 Then
             TVAValue = 0
         Else
-            TVAValue = (RevenuesTotal - MarketableWaterTotal) / ImportsToWaterMarketTotal
+            TVAValue = (RevenuesTotal - CostsTotal) / ImportsToWaterMarketTotal
         End If
         ' Formatted with N2 in the current culture.
-        Me.lblValueAdded.Text = "Total Value Added from Water Use: " + ((RevenuesTotal - MarketableWaterTotal).ToString("N2")) + " €"
+        Me.lblValueAdded.Text = "Total Value Added from Water Use: " + ((RevenuesTotal - CostsTotal).ToString("N2")) + " €"
     End Sub
 
     Private Sub btnExportButtons_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExportSummary.Click
-        Dim tblBtn As Button = CType(sender, Button)
         Dim textToExp As String = String.Empty
 
         If frmMain.modelFileName <> String.Empty Then

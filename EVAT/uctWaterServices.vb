@@ -15,7 +15,7 @@ Public Class uctWaterServices
     ''' </summary>
     Public Event ModelModified()
 
-    Private Sub uctPhaseIncome_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub uctWaterServices_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         cboExpEditPriceType.Items.AddRange(New Object() {"Fixed Volumetric", "Block Volumetric"})
         cboRevEditPriceType.Items.AddRange(New Object() {"Fixed Volumetric", "Block Volumetric"})
     End Sub
@@ -24,10 +24,9 @@ Public Class uctWaterServices
         Try
             Dim tp As Type = gridview.GetType()
             Dim viewinfo As DevExpress.XtraGrid.Views.Grid.ViewInfo.GridViewInfo = gridview.GetViewInfo()
-            Dim fid As Reflection.FieldInfo = tp.GetField("fViewInfo", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
             ' Reads the view's private scrollInfo field by reflection. If the field is not found,
             ' fid is Nothing, the exception is swallowed and the grid keeps its previous height.
-            fid = tp.GetField("scrollInfo", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            Dim fid As Reflection.FieldInfo = tp.GetField("scrollInfo", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
             Dim scrollInfo = CType(fid.GetValue(gridview), DevExpress.XtraGrid.Scrolling.ScrollInfo)
             Dim h As Integer
             Dim bounds As Rectangle = viewinfo.Bounds

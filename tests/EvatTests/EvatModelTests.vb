@@ -44,9 +44,9 @@ Public Class EvatModelTests
         Assert.Same(copy.GetPhaseById("B"), copy.getNodeById("farm").Phase)
         Assert.Null(copy.getNodeById("j").Phase)
         Assert.True(CType(copy.getNodeById("j"), Junction).IsOneToOne)
-        Dim l4 As Link = copy.GetLikById("l4")
+        Dim l4 As Link = copy.GetLinkById("l4")
         Assert.Same(copy.getNodeById("pump"), l4.ActualSource)
-        Assert.Same(copy.GetLikById("l3"), l4.GetMirrorLink)
+        Assert.Same(copy.GetLinkById("l3"), l4.GetMirrorLink)
         Assert.Equal(100, l4.GetFlowOfResource(copy.GetResourceById("water")).Quantity)
         Assert.Equal("m3", copy.GetResourceById("water").Unit)
     End Sub
@@ -60,7 +60,7 @@ Public Class EvatModelTests
         ' 1000 over 10 years at 5% is 129.50 a year; O&M is 100 fixed plus 50 kWh at 0.2.
         Assert.Equal(129.5 + 110, supply.AnnualFinancialCost, 2)
         ' 20 t of crop at 30; the CO2 (4 t at 5) and the water at its import cost 0.1 add to O&M.
-        Assert.Equal(600, farming.AnnuaIncome)
+        Assert.Equal(600, farming.AnnualIncome)
         Assert.Equal(30, farming.AnnualOpAndMaintCost, 6)
 
         Dim loaded As New EvatModel
@@ -70,7 +70,7 @@ Public Class EvatModelTests
         Dim supply2 As PhaseEvatDefinition = loaded.GetPhaseCostDefinitionByPhase(loaded.GetPhaseById("A"))
         Dim farming2 As PhaseEvatDefinition = loaded.GetPhaseCostDefinitionByPhase(loaded.GetPhaseById("B"))
         Assert.Equal(supply.AnnualFinancialCost, supply2.AnnualFinancialCost, 6)
-        Assert.Equal(farming.AnnuaIncome, farming2.AnnuaIncome, 6)
+        Assert.Equal(farming.AnnualIncome, farming2.AnnualIncome, 6)
         Assert.Equal(farming.AnnualOpAndMaintCost, farming2.AnnualOpAndMaintCost, 6)
         Assert.Equal({"Pumping Co", "Farmer"}, loaded.Actors.Select(Function(a) a.Name))
         Assert.Equal(2, loaded.Actors(0).ownerships.Count)

@@ -106,7 +106,7 @@ Public Class StageTabsTests
             EditCell(benefits, 0, "UnitValue", "300")
 
             Assert.Equal(Money(36000), income.lblAnnualBenefitsValue.Text)
-            Assert.Equal(36000, form.model.GetPhaseCostDefinitionByPhase(form.model.GetPhaseById("B")).AnnuaIncome)
+            Assert.Equal(36000, form.model.GetPhaseCostDefinitionByPhase(form.model.GetPhaseById("B")).AnnualIncome)
         End Using
     End Sub
 
