@@ -78,13 +78,13 @@ Partial Public Class frmMain
         Dim theXmlNode As XmlNode = theXmlDoc.DocumentElement.ChildNodes(0)
         model.LoadFromString(theXmlNode.SelectSingleNode("Model").OuterXml, fileVersion)
         '3 March 2013
-        Dim thexmlnode1 As XmlNode
-        thexmlnode1 = theXmlNode.SelectSingleNode("EVAT")
+        Dim evatXmlNode As XmlNode
+        evatXmlNode = theXmlNode.SelectSingleNode("EVAT")
 
         ' The EVAT data is cleared before loading, so a file without an EVAT element leaves it
         ' empty rather than keeping the previous model's data.
         model.clearEvatModel()
-        If Not thexmlnode1 Is Nothing Then
+        If Not evatXmlNode Is Nothing Then
             model.LoadEvatModelFromString(theXmlNode.SelectSingleNode("EVAT").OuterXml, fileVersion)
         End If
         Diagram.LoadFromString(theXmlNode.SelectSingleNode("Diagram").InnerXml)
